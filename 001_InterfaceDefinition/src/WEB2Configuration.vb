@@ -344,7 +344,7 @@ Public Class WEB2Configuration
     ''' Because of As New, each configuration object gets its own LanguageSetting instance. Changing
     ''' it on one configuration does not touch another.
     ''' </summary>
-    Public Property LanguageSetting As New Global.GlobalSettingClass.LanguagesSetting(Enums.Languages.CZ, Enums.TecDocLanguages.cs, False, False, Enums.TecDocLanguages.cs, False, Enums.TecDocLanguages.pl, False, Enums.TecDocLanguages.en, False, Enums.TecDocLanguages.de, False, Enums.TecDocLanguages.cs, False, Enums.TecDocLanguages.nl, False, Enums.TecDocLanguages.hu, False, Enums.TecDocLanguages.ru, False, Enums.TecDocLanguages.et, False, Enums.TecDocLanguages.lv, False, Enums.TecDocLanguages.lt)
+    Public Property LanguageSetting As New GlobalSettingClass.LanguagesSetting(Enums.Languages.CZ, Enums.TecDocLanguages.cs, False, False, Enums.TecDocLanguages.cs, False, Enums.TecDocLanguages.pl, False, Enums.TecDocLanguages.en, False, Enums.TecDocLanguages.de, False, Enums.TecDocLanguages.cs, False, Enums.TecDocLanguages.nl, False, Enums.TecDocLanguages.hu, False, Enums.TecDocLanguages.ru, False, Enums.TecDocLanguages.et, False, Enums.TecDocLanguages.lv, False, Enums.TecDocLanguages.lt)
 
     ''' <summary>
     ''' These two start at 0, whereas most other ID settings here start at -1.

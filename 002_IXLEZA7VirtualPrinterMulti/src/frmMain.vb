@@ -152,7 +152,7 @@ Public Class frmMain
     ''' </summary>
     Private Sub LogAddItem(ByVal Item As String, ByVal Ixleza As IxlezaConnection)
         If Current.ServerSettings.SaveLogToFile Then
-            Core.ErrorLogger.c("[" & Ixleza.Nazev & "] - " & Item)
+            Core.ErrorLogger.Log("[" & Ixleza.Nazev & "] - " & Item)
         End If
         LogAddItem2(Item, Ixleza)
     End Sub
@@ -658,6 +658,54 @@ Public Class frmMain
             End If
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' Prints one queued row and deletes it from the spooler once it is printed. A row with
+    ''' RAWFileData is a Base64 PDF for the Acrobat program; a row whose IDReport is below -888 and
+    ''' that has no RAWFileData is a DMS attachment (FILES.ID in Qry, file name in Name); every other
+    ''' row is a report template. The printer is the mapping's, or the row's TargetPrinter where it
+    ''' names one. A failed attempt is repeated up to PrintRepeatCount tries, PrintRepeatSleepTime
+    ''' seconds apart; a row that still fails stays queued for the next tick.
+    ''' </summary>
+    Private Sub Print(ByVal Report As Report, ByVal Ixleza As IxlezaConnection)
+        Dim DMS As Boolean = Report.IDReport < -888 And Report.RAWFileData.Length = 0
+        If Not DMS Then VerifyPrintersMappings(Ixleza, Report)
+        For Attempt As Integer = 1 To Math.Max(Ixleza.PrintRepeatCount, 1)
+            Try
+                Dim Printer As String = ""
+                If DMS Then
+                    Dim FilePath As String = ExportDMS(Val(Report.Qry), Report.Name, Ixleza)
+                    If FilePath.Length = 0 Then Throw New Exception("DMS : " & Report.Name)
+                    If Ixleza.DMSAttachmentRun Then Process.Start(FilePath)
+                Else
+                    Dim Mapping As PrinterMapping = Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(Ixleza.GUID).PrinterMappings.ItembyIDReport(Report.IDReport)
+                    Printer = Mapping.LocalPrinter
+                    If Trim(Report.TargetPrinter).Length > 0 Then Printer = Trim(Report.TargetPrinter)
+                    If Report.RAWFileData.Length > 0 Then
+                        Dim FilePath As String = SaveBase64DataToDisk(Report.RAWFileData, "PDF")
+                        If FilePath.Length = 0 Then Throw New Exception("RAWFileData : " & Report.Name)
+                        If Ixleza.AdobeAcrobatNoPrint Then
+                            ShowWithAcrobat(Ixleza.AdobeAcrobatPath, FilePath)
+                        Else
+                            PrintWithAcrobat(Ixleza.AdobeAcrobatPath, FilePath, Printer)
+                        End If
+                    ElseIf Printer = "Ixleza Preview" Then
+                        Core.Print.PrintPreview(Report.IDReport, Report.Name, Report.Qry, Report.Qry2, Report.Qry3, Report.Qry4, Report.Qry5, Report.QryType, Ixleza)
+                    ElseIf Printer = "Ixleza Preview (Text)" Then
+                        Core.Print.PrintPreviewText(Report.IDReport, Report.Name, Report.Qry, Report.Qry2, Report.Qry3, Report.Qry4, Report.Qry5, Report.QryType, Ixleza)
+                    Else
+                        Core.Print.Print(Report.IDReport, Report.Qry, Report.Qry2, Report.Qry3, Report.Qry4, Report.Qry5, Printer, Report.Copies, Report.QryType, Report.Name, Report.StartPage, Report.EndPage, Mapping.GenerateTextOutput, Mapping.UseExternalAppForPrint, Mapping.UseDirectPortTransfer, Mapping.DirectPortName, Mapping.PrintCopyType, Mapping.DuplexType, Ixleza)
+                    End If
+                End If
+                LogAddItem("Vytištěno : " & Report.Name & IIf(Printer.Length > 0, " -> " & Printer, ""), Ixleza)
+                DeleteFromSpooler(Report.ID, Ixleza)
+                Exit For
+            Catch ex As Exception
+                LogAddItem("Tisk " & Report.Name & " se nezdařil (pokus " & Attempt & ") : " & ex.Message, Ixleza)
+                If Attempt < Ixleza.PrintRepeatCount Then Threading.Thread.Sleep(Ixleza.PrintRepeatSleepTime * 1000)
+            End Try
+        Next
     End Sub
 
     ''' <summary>

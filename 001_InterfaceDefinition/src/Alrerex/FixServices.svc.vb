@@ -7,12 +7,12 @@ Namespace Alrerex
     ''' </summary>
     <System.Runtime.Serialization.DataContractAttribute()> Public Class Response
 
-        Public Sub New(ByVal Status As ReponseStatus, ByVal ErrText As String)
+        Public Sub New(ByVal Status As ClassesEL.ReponseStatus, ByVal ErrText As String)
             Me.Status = Status
             Me.ErrText = ErrText
         End Sub
 
-        <System.Runtime.Serialization.DataMemberAttribute()> Public Status As ReponseStatus = ReponseStatus._NA
+        <System.Runtime.Serialization.DataMemberAttribute()> Public Status As ClassesEL.ReponseStatus = ClassesEL.ReponseStatus._NA
         <System.Runtime.Serialization.DataMemberAttribute()> Public ErrText As String = ""
     End Class
 

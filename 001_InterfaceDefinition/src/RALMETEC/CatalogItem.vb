@@ -132,11 +132,11 @@ Namespace RALMETEC
         Private iReturnInfoShow As ItemReturnInfoShowOptions = ItemReturnInfoShowOptions.Hidden
 
         Public Property Thumbnail As String = String.Empty
-        Public Images As New List(Of [Interface].CatalogItemImage)
+        Public Images As New List(Of CatalogItemImage)
         Public Property StavySkladu As New CatalogItemStockStates
         Public TailGroups As New CatalogItemTailGroupsResult
         Public Property HasSystemParts As Boolean = False
-        Public Property SystemReplacements As New WebCatalog.WebCatalogResult
+        Public Property SystemReplacements As New WebCatalogResult
         ''' <summary>
         ''' Kept apart from SystemReplacements, which starts as an empty result, so an empty result
         ''' alone does not show whether loading happened.
@@ -148,7 +148,7 @@ Namespace RALMETEC
         ''' whether it was loaded.
         ''' </summary>
         Private _partsListLoaded As Boolean = False
-        Private _partsList As New WebCatalog.WebCatalogResult
+        Private _partsList As New WebCatalogResult
         Private _selectedList As Integer = -1
         Public Property TecDocDetailsLoaded As Boolean = False
         Public Property TecDocParameters As String = String.Empty
@@ -251,11 +251,11 @@ Namespace RALMETEC
             End Set
         End Property
 
-        Public Property PartsList() As WebCatalog.WebCatalogResult
+        Public Property PartsList() As WebCatalogResult
             Get
                 Return _partsList
             End Get
-            Set(ByVal value As WebCatalog.WebCatalogResult)
+            Set(ByVal value As WebCatalogResult)
                 _partsList = value
             End Set
         End Property

@@ -269,7 +269,7 @@ Namespace RALMETEC
                 End Try
 
                 ' An icons-only warehouse always yields an empty string, whatever the view type.
-                If (stockViewSetting.Item(ID).IconsOnly = True) Then
+                If (stockViewSetting.ItemByID(ID).IconsOnly = True) Then
                     Stav = ""
                 Else
 

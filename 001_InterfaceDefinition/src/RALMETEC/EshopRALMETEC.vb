@@ -264,7 +264,7 @@ Public Class CatalogItemDetailResult_FullList
                         r.Add(item)
                     End If
                 Else
-                    If item.StavySkladu.Item(True) Then 'skryvat neskladem a je neco skladem
+                    If item.StavySkladu.IsOnStock(True) Then 'skryvat neskladem a je neco skladem
                         If item.IDSkupina = IDSkupina Then
                             r.Add(item)
                         End If

@@ -6,10 +6,10 @@ Namespace TecDocOffline
 ''' members arrive as zero or Nothing.
 ''' </summary>
 <DataContract> Public Class Response
-    <DataMember> Public Status As ReponseStatus = ReponseStatus._NA
+    <DataMember> Public Status As ClassesEL.ReponseStatus = ClassesEL.ReponseStatus._NA
     <DataMember> Public ErrText As String = ""
 
-    Sub New(Status As ReponseStatus, ErrText As String)
+    Sub New(Status As ClassesEL.ReponseStatus, ErrText As String)
         Me.Status = Status
         Me.ErrText = ErrText
     End Sub

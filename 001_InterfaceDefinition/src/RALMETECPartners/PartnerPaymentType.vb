@@ -1,0 +1,5 @@
+Namespace RALMETECPartners
+    Public Enum PartnerPaymentType
+        _NA = -1
+    End Enum
+End Namespace

@@ -1,0 +1,6 @@
+''' <summary>
+''' Report viewer window; the caller sets CrystalReportViewer1.ReportSource and shows it modally.
+''' </summary>
+Public Class FrmPreview
+
+End Class
