@@ -4,7 +4,7 @@ set -uo pipefail
 cd "$(dirname "$0")/.."
 dotnet build VirtualPrinter.sln -nologo -v q -clp:ErrorsOnly || exit 1
 export MONO_IOMAP=all
-export PATH="$PWD/stubs/cmd/bin:$PATH"
+export PATH="$PWD/stubs/cmd/bin/Debug/net48/launcher:$PATH"
 out=$(mktemp)
 xvfb-run -a mono "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" \
   tests/bin/Debug/net48/Tests.dll -parallel none -noshadow 2>&1 | tee "$out"
