@@ -107,13 +107,24 @@ Namespace Infragistics.Win.UltraWinEditors
 
         Friend Sub AddEditorButton(button As EditorButton)
             Dim caption As String = If(String.IsNullOrEmpty(button.Text), "...", button.Text)
-            Dim b As New Button With {.Text = caption, .Dock = DockStyle.Right, .TabStop = False}
+            Dim b As New CaptionButton With {.Caption = caption, .Dock = DockStyle.Right, .TabStop = False}
             b.Width = Math.Max(22, TextRenderer.MeasureText(caption, Font).Width + 12)
             AddHandler b.Click, Sub(s, e) RaiseEvent EditorButtonClick(Me, New EditorButtonEventArgs(button))
             Controls.Add(b)
         End Sub
 
-        <Browsable(True)>
+        ' Mono's Button leaves out its text below 23 pixels of height, so the caption is drawn here.
+        Private Class CaptionButton
+            Inherits Button
+
+            Public Property Caption As String
+
+            Protected Overrides Sub OnPaint(e As PaintEventArgs)
+                MyBase.OnPaint(e)
+                TextRenderer.DrawText(e.Graphics, Caption, Font, ClientRectangle, If(Enabled, ForeColor, SystemColors.GrayText), TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
+            End Sub
+        End Class
+
         Public Overrides Property Text As String
             Get
                 If mTextBox Is Nothing Then Return MyBase.Text

@@ -255,7 +255,7 @@ Namespace Infragistics.Win.UltraWinGrid
     End Class
 
     ''' <summary>
-    ''' A DataGridView bound through DataSource. InitializeLayout is raised once the columns of a new DataSource exist;
+    ''' A DataGridView bound through DataSource. InitializeLayout is raised each time the bound columns have been made;
     ''' AfterSelectChange follows the selection.
     ''' </summary>
     Public Class UltraGrid
@@ -276,8 +276,13 @@ Namespace Infragistics.Win.UltraWinGrid
             AllowUserToDeleteRows = False
         End Sub
 
-        Protected Overrides Sub OnDataSourceChanged(e As EventArgs)
+        ' Columns are made again whenever the grid binds (a new DataSource, and under Mono its handle creation too).
+        Protected Overrides Sub OnColumnAdded(e As DataGridViewColumnEventArgs)
+            MyBase.OnColumnAdded(e)
             mLayoutPending = True
+        End Sub
+
+        Protected Overrides Sub OnDataSourceChanged(e As EventArgs)
             MyBase.OnDataSourceChanged(e)
             RaiseLayoutIfReady()
         End Sub

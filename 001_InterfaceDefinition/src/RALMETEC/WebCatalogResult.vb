@@ -520,7 +520,7 @@ Namespace RALMETEC
     Public Sub FilterApply(ByVal BrandFilter As SortedSet(Of String), ByVal cf As WEB2Configuration, ByVal stocks As StockViewSetting, ByVal userStockID As Integer, ByVal selectedBrands As List(Of Integer))
       ' toto je podprogram, ktery se nestare o razeni
       ' a bohužel to bude musí být opraveno !!!
-      FilterApply(BrandFilter, cf, stocks, userStockID, selectedBrands)
+      FilterApply(BrandFilter, cf, stocks, userStockID, False, False, String.Empty, String.Empty, False, selectedBrands, -1)
     End Sub
 
     Private iSortMode As WebCatalogItemSortMode = WebCatalogItemSortMode.VazbaSystemu_StavSkladu_KodTecDoc

@@ -11,7 +11,7 @@ Namespace RALMETECAdministrator
         ''' </summary>
         Public ReadOnly Property NameHtml As String
             Get
-                Return IIf(Me.Name Is Nothing, String.Empty, Me.Name.Replace("<", "&lt;"))
+                Return If(Me.Name Is Nothing, String.Empty, Me.Name.Replace("<", "&lt;"))
             End Get
         End Property
 
@@ -38,7 +38,7 @@ Namespace RALMETECAdministrator
         ''' </summary>
         Public ReadOnly Property PathHtml As String
             Get
-                Return IIf(Me.Path Is Nothing, String.Empty, Me.Path.Replace("<", "&lt;"))
+                Return If(Me.Path Is Nothing, String.Empty, Me.Path.Replace("<", "&lt;"))
             End Get
         End Property
         Property Discount As Double = 0.0

@@ -188,7 +188,7 @@ Namespace RALMETECBasket
             Get
                 Dim l As New List(Of BasketItem)
                 For Each b As BasketItem In iList.Values
-                    l.AddRange(iList.Values)
+                    l.Add(b)
                 Next
                 Return l
             End Get

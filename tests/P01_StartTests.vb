@@ -1,0 +1,41 @@
+Imports System.IO
+Imports IXLEZA._7.VirtualPrinterMulti.Core
+Imports Xunit
+
+<Collection("Program")>
+Public Class P01_StartTests
+    Inherits ProgramTest
+
+    Sub New(ByVal Fixture As ProgramFixture)
+        MyBase.New(Fixture)
+    End Sub
+
+    <Fact>
+    Public Sub StartWithOneConnectionLoadsItsFolderAndFillsThePrinterCombo()
+        Dim c = F.NewConnection()
+        Dim Folder As String = Path.Combine(F.Work, c.GUID)
+        Directory.CreateDirectory(Folder)
+        File.WriteAllText(Path.Combine(Folder, "definitions.cfg"), "<Ixleza.VirtualPrintServer><Definitions><Definition IDReport=""7"" TimeStamp=""01.02.2024 10:00:00"" /></Definitions></Ixleza.VirtualPrintServer>")
+        File.WriteAllText(Path.Combine(Folder, "mappings.cfg"), "<Ixleza.VirtualPrintServer><Mappings><Mapping IDReport=""7"" ReportName=""Faktura"" LocalPrinter=""PDF"" GenerateTextOutput=""False"" /></Mappings></Ixleza.VirtualPrintServer>")
+
+        Dim Main = F.Start(c)
+
+        Dim n As Integer = Main.cboPrinters.Items.Count
+        Assert.Equal("Ixleza Preview", Main.cboPrinters.Items(n - 2).DisplayText)
+        Assert.Equal("Ixleza Preview (Text)", Main.cboPrinters.Items(n - 1).DisplayText)
+        Assert.True(Main.cboPrinters.SelectedIndex >= 0)
+        Dim Loaded = Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(c.GUID)
+        Assert.Equal(New Date(2024, 2, 1, 10, 0, 0), Loaded.ReportDefinitions.ItembyIDReport(7).TimeStamp)
+        Assert.Equal("PDF", Loaded.PrinterMappings.ItembyIDReport(7).LocalPrinter)
+        Assert.Contains("Testovací DB", ProgramFixture.Log(Main))
+    End Sub
+
+    <Fact>
+    Public Sub StartWithoutConfigOrConnectionsSaysWhyNothingIsProcessed()
+        File.Delete(Path.Combine(ProgramFixture.AppFolder, "config.cfg"))
+        Current.ServerSettings = Settings.UI.LoadServerSettings()
+        Assert.Contains("Nepodařilo se načíst konfiguraci", ProgramFixture.Log(ProgramFixture.Launch()))
+
+        Assert.Contains("Nemáte zadáno připojení", ProgramFixture.Log(F.Start()))
+    End Sub
+End Class

@@ -1,0 +1,188 @@
+Imports System.Data.SqlClient
+Imports System.IO
+Imports System.Reflection
+Imports IXLEZA._7.VirtualPrinterMulti
+Imports IXLEZA._7.VirtualPrinterMulti.Core
+Imports IXLEZA._7.VirtualPrinterMulti.Core.Settings
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' Test helper for the program's tests: runs the SQL Server stand-in (stubs/SqlServer) on a free
+''' port with a fresh database built from the program's Schema.sql, and writes config.cfg with one
+''' connection to it into the program's application folder.
+''' </summary>
+Public Class ProgramFixture
+    Implements IDisposable
+
+    Public ReadOnly Port As Integer
+    Public ReadOnly Work As String = Path.Combine(Path.GetTempPath(), "vp-tests-" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly Server As Process
+
+    Public Shared ReadOnly Property AppFolder As String
+        Get
+            Return My.Application.Info.DirectoryPath
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Repo As String
+        Get
+            Return Path.GetFullPath(Path.Combine(AppFolder, "..", "..", "..", ".."))
+        End Get
+    End Property
+
+    Sub New()
+        Directory.CreateDirectory(Work)
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        Port = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
+        Dim info As New ProcessStartInfo("mono", String.Format("""{0}"" {1} ""{2}"" sa heslo ""{3}""", Path.Combine(Repo, "stubs", "SqlServer", "bin", "Debug", "net48", "SqlServer.exe"), Port, Path.Combine(Work, "db.sqlite"), Path.Combine(AppFolder, "Schema.sql")))
+        info.UseShellExecute = False
+        info.RedirectStandardOutput = True
+        Server = Process.Start(info)
+        AddHandler Server.OutputDataReceived, Sub(s, e) Return
+        Server.BeginOutputReadLine()
+        For i As Integer = 1 To 100
+            Try
+                Using c As New Net.Sockets.TcpClient("127.0.0.1", Port)
+                End Using
+                Exit For
+            Catch
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' A connection to the stand-in, as the settings dialog saves it.
+    ''' </summary>
+    Public Function NewConnection(Optional Password As String = "heslo") As IxlezaConnection
+        Dim c As New IxlezaConnection
+        c.Nazev = "Testovací DB"
+        c.GUID = Guid.NewGuid.ToString
+        c.SQLServer = "127.0.0.1"
+        c.SQLPort = Port
+        c.SQLDatabase = "IXLEZA"
+        c.SQLUser = "sa"
+        c.SQLPass = Password
+        c.PrintRepeatCount = 1
+        Return c
+    End Function
+
+    ''' <summary>
+    ''' Writes config.cfg through the program's own SaveServerSettings and starts the program the
+    ''' way My.MyApplication does: settings loaded, then frmMain created.
+    ''' </summary>
+    Public Function Start(ByVal ParamArray Connections() As IxlezaConnection) As frmMain
+        WriteConfig(Connections)
+        Current.ServerSettings = UI.LoadServerSettings()
+        Return Launch()
+    End Function
+
+    Private Shared Last As frmMain
+
+    ''' <summary>
+    ''' Creates frmMain and stops the poll timer of the one created before, so only the current
+    ''' window polls the queue.
+    ''' </summary>
+    Public Shared Function Launch() As frmMain
+        If Last IsNot Nothing Then CType(GetType(frmMain).GetField("_iTimer", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Last), Timer).Enabled = False
+        Last = New frmMain
+        Return Last
+    End Function
+
+    Public Sub WriteConfig(ByVal ParamArray Connections() As IxlezaConnection)
+        Current.ServerSettings = New ServerSettings(False, True, False, "Tiskový server", 1, Work, False, "", False, "", True)
+        For Each c As IxlezaConnection In Connections
+            Current.ServerSettings.IxlezaConnections.Add(c)
+        Next
+        UI.SaveServerSettings()
+    End Sub
+
+    ''' <summary>
+    ''' Queues one row for this PC in NETCOM_PrintSpooler_Virtual.
+    ''' </summary>
+    Public Sub Queue(ByVal IDReport As Integer, ByVal Name As String, Optional Qry As String = "", Optional Copies As Integer = 1, Optional RAWFileData As String = Nothing, Optional TargetPrinter As String = "")
+        Sql("INSERT INTO NETCOM_PrintSpooler_Virtual (IDReport, Name, Qry, Copies, QryType, StartPage, EndPage, TargetPrinter, RAWFileData, VirtualServer) VALUES (@p0, @p1, @p2, @p3, 9, 0, 0, @p4, @p5, @p6)", IDReport, Name, Qry, Copies, TargetPrinter, RAWFileData, Environment.MachineName)
+    End Sub
+
+    Public Function Queued() As Integer
+        Return CInt(Sql("SELECT COUNT(*) FROM NETCOM_PrintSpooler_Virtual"))
+    End Function
+
+    ''' <summary>
+    ''' Runs one poll of the queue as the program's timer does.
+    ''' </summary>
+    Public Shared Sub Tick(ByVal Main As frmMain)
+        Invoke(Main, "iTimer_Tick", Nothing, EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next modal window of type T: Answer sees it, then it is closed.
+    ''' </summary>
+    Public Shared Sub WhenShown(Of T As Form)(ByVal Answer As Action(Of T))
+        Dim tm As New Timer With {.Interval = 200}
+        AddHandler tm.Tick, Sub()
+                                Dim f As T = Application.OpenForms.OfType(Of T).FirstOrDefault()
+                                If f Is Nothing Then Return
+                                tm.Stop()
+                                Answer(f)
+                                f.Close()
+                            End Sub
+        tm.Start()
+    End Sub
+
+    Public Function Sql(ByVal Text As String, ByVal ParamArray Values() As Object) As Object
+        Using cn As New SqlConnection("server=127.0.0.1," & Port & ";Database=IXLEZA;User ID=sa;password=heslo;Pooling=False")
+            cn.Open()
+            Dim cmd As New SqlCommand(Text, cn)
+            For i As Integer = 0 To Values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, If(Values(i), DBNull.Value))
+            Next
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Calls a private member of the program, as its own event handlers do.
+    ''' </summary>
+    Public Shared Function Invoke(ByVal Target As Object, ByVal Name As String, ByVal ParamArray Args() As Object) As Object
+        Return Target.GetType().GetMethod(Name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(Target, Args)
+    End Function
+
+    Public Shared Function Log(ByVal Main As frmMain) As String
+        Return String.Join(vbLf, Main.Logger.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Try
+            Server.Kill()
+        Catch
+        End Try
+    End Sub
+End Class
+
+<CollectionDefinition("Program")>
+Public Class ProgramCollection
+    Implements ICollectionFixture(Of ProgramFixture)
+End Class
+
+''' <summary>
+''' Base of the program's tests: the program runs under the Czech culture, as on its users' PCs, so
+''' the day-first dates it writes read back.
+''' </summary>
+Public MustInherit Class ProgramTest
+    Implements IDisposable
+    Protected ReadOnly F As ProgramFixture
+    Private ReadOnly Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+
+    Sub New(ByVal Fixture As ProgramFixture)
+        F = Fixture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("cs-CZ")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Threading.Thread.CurrentThread.CurrentCulture = Culture
+    End Sub
+End Class
