@@ -133,9 +133,14 @@ Public Class ProgramFixture
         tm.Start()
     End Sub
 
+    Public Function Open() As SqlConnection
+        Dim cn As New SqlConnection("server=127.0.0.1," & Port & ";Database=IXLEZA;User ID=sa;password=heslo;Pooling=False")
+        cn.Open()
+        Return cn
+    End Function
+
     Public Function Sql(ByVal Text As String, ByVal ParamArray Values() As Object) As Object
-        Using cn As New SqlConnection("server=127.0.0.1," & Port & ";Database=IXLEZA;User ID=sa;password=heslo;Pooling=False")
-            cn.Open()
+        Using cn As SqlConnection = Open()
             Dim cmd As New SqlCommand(Text, cn)
             For i As Integer = 0 To Values.Length - 1
                 cmd.Parameters.AddWithValue("@p" & i, If(Values(i), DBNull.Value))
