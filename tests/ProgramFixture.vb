@@ -133,6 +133,21 @@ Public Class ProgramFixture
         tm.Start()
     End Sub
 
+    ''' <summary>
+    ''' Answers the next message box (MsgBox) by clicking the button of Result; Seen gets its text.
+    ''' </summary>
+    Public Shared Sub AnswerMessage(ByVal Result As DialogResult, ByVal Seen As Action(Of String))
+        Dim tm As New Timer With {.Interval = 200}
+        AddHandler tm.Tick, Sub()
+                                Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(o) o.GetType().Name = "MessageBoxForm")
+                                If f Is Nothing Then Return
+                                tm.Stop()
+                                Seen(CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
+                                CType(f.GetType().GetField("buttons", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), Button()).First(Function(b) b IsNot Nothing AndAlso b.DialogResult = Result).PerformClick()
+                            End Sub
+        tm.Start()
+    End Sub
+
     Public Function Open() As SqlConnection
         Dim cn As New SqlConnection("server=127.0.0.1," & Port & ";Database=IXLEZA;User ID=sa;password=heslo;Pooling=False")
         cn.Open()
