@@ -1,4 +1,3 @@
-Imports System.IO
 Imports Xunit
 
 <Collection("Program")>
@@ -12,26 +11,20 @@ Public Class P03_RegisterTests
     <Fact>
     Public Sub StartRegistersThisPCWithItsWanIPAndExpiry()
         F.Sql("DELETE FROM NETCOM_VirtualServers")
-        Dim WS As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(ProgramFixture.Repo, "stubs", "PublicWS", "bin", "Debug", "net48", "PublicWS.exe") & """ 8733") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Try
-            WS.StandardOutput.ReadLine()
-            Dim Main = F.Start(F.NewConnection())
-            For i As Integer = 1 To 100
-                Windows.Forms.Application.DoEvents()
-                If CInt(F.Sql("SELECT COUNT(*) FROM NETCOM_VirtualServers")) > 0 Then Exit For
-                Threading.Thread.Sleep(100)
-            Next
-            Using cn = F.Open(), dr = New Data.SqlClient.SqlCommand("SELECT * FROM NETCOM_VirtualServers", cn).ExecuteReader()
-                Assert.True(dr.Read())
-                Assert.Equal(Environment.MachineName, dr("VirtualServer"))
-                Assert.Equal("Tiskový server", dr("Description"))
-                Assert.Equal("127.0.0.1", dr("IPAdress"))
-                Assert.InRange(CDate(dr("DateForDelete")), Now.AddSeconds(50), Now.AddSeconds(61))
-                Assert.True(CBool(dr("Active")))
-                Assert.False(dr.Read())
-            End Using
-        Finally
-            WS.Kill()
-        End Try
+        Dim Main = F.Start(F.NewConnection())
+        For i As Integer = 1 To 300
+            Windows.Forms.Application.DoEvents()
+            If CInt(F.Sql("SELECT COUNT(*) FROM NETCOM_VirtualServers")) > 0 Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Using cn = F.Open(), dr = New Data.SqlClient.SqlCommand("SELECT * FROM NETCOM_VirtualServers", cn).ExecuteReader()
+            Assert.True(dr.Read())
+            Assert.Equal(Environment.MachineName, dr("VirtualServer"))
+            Assert.Equal("Tiskový server", dr("Description"))
+            Assert.Equal("127.0.0.1", dr("IPAdress"))
+            Assert.InRange(CDate(dr("DateForDelete")), Now.AddSeconds(50), Now.AddSeconds(61))
+            Assert.True(CBool(dr("Active")))
+            Assert.False(dr.Read())
+        End Using
     End Sub
 End Class

@@ -34,10 +34,7 @@ Public Class P04_TrayTests
         Item(Menu, "Zobrazit").PerformClick()
         Assert.True(Main.Visible)
 
-        Dim Question As String = Nothing
-        ProgramFixture.AnswerMessage(DialogResult.No, Sub(t) Question = t)
-        Item(Menu, "Ukončit").PerformClick()
-        Assert.StartsWith("Přejete si vypnout aplikaci", Question)
+        Assert.StartsWith("Přejete si vypnout aplikaci", MessageOf(Sub() Item(Menu, "Ukončit").PerformClick(), MsgBoxResult.No))
         Assert.True(Main.NotifyIcon1.Visible)
     End Sub
 
@@ -98,11 +95,8 @@ Public Class P06_LogTests
         Assert.Contains("[Testovací DB] - řádek logu", Written)
         Assert.DoesNotContain("bez souboru", Written)
 
-        Dim Shown As String = Nothing
         Main.Logger.SelectedIndex = Main.Logger.Items.Count - 1
-        ProgramFixture.AnswerMessage(DialogResult.OK, Sub(t) Shown = t)
-        ProgramFixture.Invoke(Main, "Logger_DoubleClick", Main.Logger, EventArgs.Empty)
-        Assert.Equal(Last, Shown)
+        Assert.Equal(Last, MessageOf(Sub() ProgramFixture.Invoke(Main, "Logger_DoubleClick", Main.Logger, EventArgs.Empty)))
 
         ProgramFixture.Invoke(Main, "UltraToolbarsManager1_ToolClick", Main.UltraToolbarsManager1, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(Main.UltraToolbarsManager1.Tools("ClearLog")))
         Assert.Equal(0, Main.Logger.Items.Count)

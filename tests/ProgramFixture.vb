@@ -9,8 +9,9 @@ Imports Xunit
 
 ''' <summary>
 ''' Test helper for the program's tests: runs the SQL Server stand-in (stubs/SqlServer) on a free
-''' port with a fresh database built from the program's Schema.sql, and writes config.cfg with one
-''' connection to it into the program's application folder.
+''' port with a fresh database built from the program's Schema.sql and the public web service
+''' (stubs/PublicWS) on the port of the endpoint in App.config, and writes config.cfg with one
+''' connection to the database into the program's application folder.
 ''' </summary>
 Public Class ProgramFixture
     Implements IDisposable
@@ -18,6 +19,7 @@ Public Class ProgramFixture
     Public ReadOnly Port As Integer
     Public ReadOnly Work As String = Path.Combine(Path.GetTempPath(), "vp-tests-" & Guid.NewGuid.ToString("N"))
     Private ReadOnly Server As Process
+    Private ReadOnly WS As Process
 
     Public Shared ReadOnly Property AppFolder As String
         Get
@@ -32,6 +34,9 @@ Public Class ProgramFixture
     End Property
 
     Sub New()
+        ' Every window the tests open keeps background workers on the thread pool, more than one
+        ' program ever runs; without spare threads the web service's first call waits for them.
+        Threading.ThreadPool.SetMinThreads(64, 64)
         Directory.CreateDirectory(Work)
         Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         l.Start()
@@ -43,6 +48,8 @@ Public Class ProgramFixture
         Server = Process.Start(info)
         AddHandler Server.OutputDataReceived, Sub(s, e) Return
         Server.BeginOutputReadLine()
+        WS = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(Repo, "stubs", "PublicWS", "bin", "Debug", "net48", "PublicWS.exe") & """ 8733") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        WS.StandardOutput.ReadLine()
         For i As Integer = 1 To 100
             Try
                 Using c As New Net.Sockets.TcpClient("127.0.0.1", Port)
@@ -83,11 +90,14 @@ Public Class ProgramFixture
     Private Shared Last As frmMain
 
     ''' <summary>
-    ''' Creates frmMain and stops the poll timer of the one created before, so only the current
-    ''' window polls the queue.
+    ''' Creates frmMain and stops the poll timer and the registration loop of the one created
+    ''' before, so only the current window polls the queue.
     ''' </summary>
     Public Shared Function Launch() As frmMain
-        If Last IsNot Nothing Then CType(GetType(frmMain).GetField("_iTimer", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Last), Timer).Enabled = False
+        If Last IsNot Nothing Then
+            CType(GetType(frmMain).GetField("_iTimer", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Last), Timer).Enabled = False
+            CType(GetType(frmMain).GetField("_BG_RegisterVS", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Last), System.ComponentModel.BackgroundWorker).CancelAsync()
+        End If
         Last = New frmMain
         Return Last
     End Function
@@ -133,21 +143,6 @@ Public Class ProgramFixture
         tm.Start()
     End Sub
 
-    ''' <summary>
-    ''' Answers the next message box (MsgBox) by clicking the button of Result; Seen gets its text.
-    ''' </summary>
-    Public Shared Sub AnswerMessage(ByVal Result As DialogResult, ByVal Seen As Action(Of String))
-        Dim tm As New Timer With {.Interval = 200}
-        AddHandler tm.Tick, Sub()
-                                Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(o) o.GetType().Name = "MessageBoxForm")
-                                If f Is Nothing Then Return
-                                tm.Stop()
-                                Seen(CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
-                                CType(f.GetType().GetField("buttons", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), Button()).First(Function(b) b IsNot Nothing AndAlso b.DialogResult = Result).PerformClick()
-                            End Sub
-        tm.Start()
-    End Sub
-
     Public Function Open() As SqlConnection
         Dim cn As New SqlConnection("server=127.0.0.1," & Port & ";Database=IXLEZA;User ID=sa;password=heslo;Pooling=False")
         cn.Open()
@@ -176,10 +171,12 @@ Public Class ProgramFixture
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Try
-            Server.Kill()
-        Catch
-        End Try
+        For Each p As Process In {Server, WS}
+            Try
+                p.Kill()
+            Catch
+            End Try
+        Next
     End Sub
 End Class
 
@@ -200,9 +197,70 @@ Public MustInherit Class ProgramTest
     Sub New(ByVal Fixture As ProgramFixture)
         F = Fixture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("cs-CZ")
+        ' Mono's HttpUtility, which the library's B2C XML calls, switches the whole process to the
+        ' web configuration system; the program reads its client endpoint from its own.
+        Dim System As Reflection.FieldInfo = GetType(Configuration.ConfigurationManager).GetField("configSystem", BindingFlags.Static Or BindingFlags.NonPublic)
+        If System.GetValue(Nothing).GetType().Name <> "ClientConfigurationSystem" Then System.SetValue(Nothing, Activator.CreateInstance(System.FieldType.Assembly.GetType("System.Configuration.ClientConfigurationSystem"), True))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Threading.Thread.CurrentThread.CurrentCulture = Culture
     End Sub
 End Class
+
+''' <summary>
+''' Answers the message boxes and the folder and file dialogs that the program's forms show.
+''' </summary>
+Friend Module Dialogs
+    ''' <summary>
+    ''' Runs Act and answers the message box it shows (Mono's MessageBoxForm) with the button
+    ''' Answer; returns the box's text, or Nothing when none was shown.
+    ''' </summary>
+    Public Function MessageOf(ByVal Act As Action, Optional ByVal Answer As MsgBoxResult = MsgBoxResult.Ok) As String
+        Dim Text As String = Nothing
+        AnswerNext(Function(f) f.GetType().Name = "MessageBoxForm", Sub(f)
+                                                                   Text = CStr(Field(f, "msgbox_text"))
+                                                                   f.GetType().GetMethod(Answer.ToString() & "Click", Flags).Invoke(f, {f, EventArgs.Empty})
+                                                               End Sub, Act)
+        Return Text
+    End Function
+
+    ''' <summary>
+    ''' Runs Act and answers the folder or file dialog it shows (Mono's CommonDialog form) with Choice.
+    ''' </summary>
+    Public Sub Pick(ByVal Choice As String, ByVal Act As Action)
+        AnswerNext(Function(f) f.GetType().Name = "DialogForm", Sub(f)
+                                                               Dim Dialog As Object = Field(f, "owner")
+                                                               If TypeOf Dialog Is FolderBrowserDialog Then
+                                                                   CType(Dialog, FolderBrowserDialog).SelectedPath = Choice
+                                                                   CType(Field(Dialog, "okButton"), Button).PerformClick()
+                                                               Else
+                                                                   CType(Field(Dialog, "fileNameComboBox"), ComboBox).Text = Choice
+                                                                   CType(Field(Dialog, "openSaveButton"), Button).PerformClick()
+                                                               End If
+                                                           End Sub, Act)
+    End Sub
+
+    Private Sub AnswerNext(ByVal Match As Func(Of Form, Boolean), ByVal Reply As Action(Of Form), ByVal Act As Action)
+        Dim tm As New Timer With {.Interval = 200}
+        AddHandler tm.Tick, Sub()
+                                Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Match)
+                                If f Is Nothing Then Return
+                                tm.Stop()
+                                Reply(f)
+                            End Sub
+        tm.Start()
+        Act()
+        tm.Stop()
+    End Sub
+
+    Private Const Flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+
+    Private Function Field(ByVal Target As Object, ByVal Name As String) As Object
+        Dim t As Type = Target.GetType()
+        While t.GetField(Name, Flags) Is Nothing
+            t = t.BaseType
+        End While
+        Return t.GetField(Name, Flags).GetValue(Target)
+    End Function
+End Module

@@ -63,19 +63,31 @@ Namespace Infragistics.Win.UltraWinListView
             mOwner = owner
         End Sub
 
+        ''' <summary>
+        ''' Selects the item and raises ItemSelectionChanged, also before the list has a handle (a form
+        ''' filling its list in its constructor), when Mono's ListView raises nothing itself.
+        ''' </summary>
         Public Sub Add(item As UltraListViewItem)
             item.Selected = True
+            If Not mOwner.IsHandleCreated Then mOwner.RaiseItemSelectionChanged()
         End Sub
+
+        ' Read from the items, as Mono's SelectedItems stays empty until the list has a handle.
+        Private ReadOnly Property Selected As List(Of ListViewItem)
+            Get
+                Return mOwner.BaseItems.Cast(Of ListViewItem).Where(Function(i) i.Selected).ToList()
+            End Get
+        End Property
 
         Public ReadOnly Property Count As Integer
             Get
-                Return mOwner.BaseSelectedItems.Count
+                Return Selected.Count
             End Get
         End Property
 
         Default Public ReadOnly Property Item(index As Integer) As UltraListViewItem
             Get
-                Return DirectCast(mOwner.BaseSelectedItems(index), UltraListViewItem)
+                Return DirectCast(Selected(index), UltraListViewItem)
             End Get
         End Property
     End Class
@@ -157,12 +169,6 @@ Namespace Infragistics.Win.UltraWinListView
             End Get
         End Property
 
-        Friend ReadOnly Property BaseSelectedItems As SelectedListViewItemCollection
-            Get
-                Return MyBase.SelectedItems
-            End Get
-        End Property
-
         Public Shadows Property View As UltraListViewStyle
             Get
                 Return UltraListViewStyle.List
@@ -171,6 +177,10 @@ Namespace Infragistics.Win.UltraWinListView
                 MyBase.View = System.Windows.Forms.View.List
             End Set
         End Property
+
+        Friend Sub RaiseItemSelectionChanged()
+            RaiseEvent ItemSelectionChanged(Me, New ItemSelectionChangedEventArgs)
+        End Sub
 
         Protected Overrides Sub OnItemSelectionChanged(e As ListViewItemSelectionChangedEventArgs)
             MyBase.OnItemSelectionChanged(e)

@@ -43,6 +43,7 @@ Namespace PublicWSStandIn
                         "</GetWANIPResult></GetWANIPResponse></s:Body></s:Envelope>"
                     Dim body() As Byte = Text.Encoding.UTF8.GetBytes(envelope)
                     ctx.Response.StatusCode = 200
+                    ctx.Response.KeepAlive = False
                     ctx.Response.ContentType = "text/xml; charset=utf-8"
                     ctx.Response.ContentLength64 = body.Length
                     ctx.Response.OutputStream.Write(body, 0, body.Length)
