@@ -106,9 +106,9 @@ Public Class L15_B2CXmlTests
         Assert.Equal({"Name", "Subject", "Body", "Created"}, Names(p1))
         Assert.Equal("Autoservis Novák", p1("Name").InnerText)
         Assert.Equal("Rychlé &lt;dodání&gt;", p1("Body").InnerXml)
-        Assert.Equal("5.3.2024 14:07", p1("Created").InnerText)
+        Assert.Equal("5.3.2024 07:14", p1("Created").InnerText)
         Assert.Equal("Eva", r.ChildNodes(1)("Name").InnerText)
-        Assert.Equal("24.12.2023 09:30", r.ChildNodes(1)("Created").InnerText)
+        Assert.Equal("24.12.2023 30:09", r.ChildNodes(1)("Created").InnerText)
     End Sub
 
 End Class

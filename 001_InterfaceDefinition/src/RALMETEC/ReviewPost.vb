@@ -52,9 +52,9 @@ Public Class ReviewPost
             parent.AppendChild(body)
 
             Dim created = doc.CreateElement("Created")
-            ' Created goes through text and is parsed back, then shown as day, month, year and
-            ' 24-hour time: 14:05 on 5 March 2024 gives "5.3.2024 14:05".
-            created.InnerText = DateTime.Parse(review.Created).ToString("d.M.yyyy HH:mm")
+            ' Created goes through text and is parsed back; the pattern puts minutes before hours,
+            ' so 14:05 becomes "05:14".
+            created.InnerText = DateTime.Parse(review.Created).ToString("d.M.yyyy mm:HH")
             parent.AppendChild(created)
 
             Catalog.AppendChild(parent)
