@@ -132,15 +132,10 @@ Public Class ProgramFixture
     ''' Answers the next modal window of type T: Answer sees it, then it is closed.
     ''' </summary>
     Public Shared Sub WhenShown(Of T As Form)(ByVal Answer As Action(Of T))
-        Dim tm As New Timer With {.Interval = 200}
-        AddHandler tm.Tick, Sub()
-                                Dim f As T = Application.OpenForms.OfType(Of T).FirstOrDefault()
-                                If f Is Nothing Then Return
-                                tm.Stop()
-                                Answer(f)
-                                f.Close()
-                            End Sub
-        tm.Start()
+        Arm(Function(f) TypeOf f Is T, Sub(f)
+                                           Answer(CType(f, T))
+                                           f.Close()
+                                       End Sub)
     End Sub
 
     Public Function Open() As SqlConnection
@@ -242,6 +237,16 @@ Friend Module Dialogs
     End Sub
 
     Private Sub AnswerNext(ByVal Match As Func(Of Form, Boolean), ByVal Reply As Action(Of Form), ByVal Act As Action)
+        Dim tm As Timer = Arm(Match, Reply)
+        Act()
+        tm.Stop()
+    End Sub
+
+    ''' <summary>
+    ''' Polls the open windows (a modal one pumps the timer) and hands the first that Match picks
+    ''' to Reply, once.
+    ''' </summary>
+    Public Function Arm(ByVal Match As Func(Of Form, Boolean), ByVal Reply As Action(Of Form)) As Timer
         Dim tm As New Timer With {.Interval = 200}
         AddHandler tm.Tick, Sub()
                                 Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Match)
@@ -250,9 +255,8 @@ Friend Module Dialogs
                                 Reply(f)
                             End Sub
         tm.Start()
-        Act()
-        tm.Stop()
-    End Sub
+        Return tm
+    End Function
 
     Private Const Flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
 
