@@ -110,6 +110,16 @@ Public Class L04_UserSettingTests
     End Sub
 
     <Fact>
+    Public Sub ShortStockConstructorsKeepTheirValues()
+        Dim s11 As New StockItem(True, 6, 20, "Ostrava", "sklad u dálnice", True, False, 0, True, True, 3)
+        Assert.Equal({"True", "6", "20", "", "Ostrava", "sklad u dálnice", "True", "True", "3"},
+                     {CStr(s11.IsMain), CStr(s11.ID), CStr(s11.IDBranch), s11.Number, s11.Name, s11.EshopTooltip, CStr(s11.Distributive), CStr(s11.IconsOnly), CStr(s11.OldOrder)})
+        Dim s7 As New StockItem(6, "S6", "Ostrava", True, False, 0, True)
+        Assert.True(s7.Distributive)
+        Assert.Equal("S6", s7.Number)
+    End Sub
+
+    <Fact>
     Public Sub UserTecDocLanguagesReadsNothingAsEmpty()
         Dim user As New UserSettingClass()
         Assert.Equal("", user.USER_TecDocLanguages)

@@ -69,10 +69,10 @@ Public Class StockItem
 	End Sub
 
 	Public Sub New(isMain As Boolean, id As Integer, idBranch As Integer, name As String, tooltip As String, eshopView As Boolean, fictiveStateShow As Boolean, fictiveState As Integer, distributive As Boolean, iconsOnly As Boolean, oldOrder As Integer)
-		Me.New(False, id, -1, "", name, String.Empty, eshopView, fictiveStateShow, fictiveState, False, False, 0)
+		Me.New(isMain, id, idBranch, "", name, tooltip, eshopView, fictiveStateShow, fictiveState, distributive, iconsOnly, oldOrder)
 	End Sub
 	Public Sub New(id As Integer, number As String, name As String, eshopView As Boolean, fictiveStateShow As Boolean, fictiveState As Integer, distributive As Boolean)
-		Me.New(False, id, -1, number, name, String.Empty, eshopView, fictiveStateShow, fictiveState, False, False, 0)
+		Me.New(False, id, -1, number, name, String.Empty, eshopView, fictiveStateShow, fictiveState, distributive, False, 0)
 	End Sub
 	''' <summary>
 	''' IsMain, Distributive and IconsOnly become False, IDBranch -1, OldOrder 0 and the tooltip
