@@ -102,6 +102,20 @@ Public Class P09_PrinterMappingsTests
     End Sub
 
     <Fact>
+    Public Sub MappingsGoToTheRowOfTheAlternativeIdentifier()
+        F.Sql("DELETE FROM NETCOM_VirtualServers")
+        Dim c = F.NewConnection()
+        Dim Main = F.Start(c)
+        Current.ServerSettings.AlternativniIdentifikator = "TISK-01"
+        ProgramFixture.Invoke(Main, "RegisterPrintServers")
+        Dim a As New frmAddPrinterMapping(-1, "", frmAddPrinterMapping.FormType.NewRecord, Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(c.GUID))
+        a.txtTiskopisID.Text = "12"
+        a.txtTiskopisName.Text = "Faktura"
+        ProgramFixture.Invoke(a, "btnOK_Click", Nothing, EventArgs.Empty)
+        Assert.Contains("IDReport=""12""", CStr(F.Sql("SELECT Mappings FROM NETCOM_VirtualServers WHERE VirtualServer=@p0", "TISK-01")))
+    End Sub
+
+    <Fact>
     Public Sub ConnectionComboButtonStatesValidationAndDeleteAnsweredNo()
         Dim c1 = F.NewConnection(), c2 = F.NewConnection()
         c2.Nazev = "Druhá DB"

@@ -161,7 +161,7 @@ Public Class frmAddPrinterMapping
         Core.Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(iIxleza.GUID).PrinterMappings.Add(New InterfaceDefinition.ClassesVirtualPrintServer.PrinterMapping(Val(txtTiskopisID.Text), txtTiskopisName.Text, Me.cboPrinter.SelectedItem.DisplayText, Me.chkTextOutput.Checked, Me.chkUseExternalApp.Checked, Trim(Me.txtExternalAppCommand.Text), Val(Me.nmTextFileLF.Value), Val(Me.nmTextFileLFHeader.Value), Me.txtCutPaperESC.Text, Me.chkMappingLocked.Checked, Me.chkUseDirectPortTransfer.Checked, Me.cboDirectPortName.SelectedItem.DisplayText, Me.cboPrintCopyType.SelectedItem.DataValue, Me.cboDuplexType.SelectedItem.DataValue))
         ' Writes the whole mapping list of this connection to DataFolderPath\<connection
         ' GUID>\mappings.cfg.
-        InterfaceDefinition.ClassesVirtualPrintServer.UI.SavePrinterMappings(Core.Current.ServerSettings.DataFolderPath & "\" & iIxleza.GUID & "\" & "mappings.cfg", Core.Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(iIxleza.GUID).PrinterMappings, Trim(My.Computer.Name), Core.Database.Connection(iIxleza))
+        InterfaceDefinition.ClassesVirtualPrintServer.UI.SavePrinterMappings(Core.Current.ServerSettings.DataFolderPath & "\" & iIxleza.GUID & "\" & "mappings.cfg", Core.Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(iIxleza.GUID).PrinterMappings, Core.Current.GetPCIdentifikator, Core.Database.Connection(iIxleza))
     End Sub
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
 

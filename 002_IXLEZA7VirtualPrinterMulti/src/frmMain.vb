@@ -634,7 +634,7 @@ Public Class frmMain
                             iAdd.ShowDialog()
                         Case True
                             Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(Ixleza.GUID).PrinterMappings.Add(New InterfaceDefinition.ClassesVirtualPrintServer.PrinterMapping(Report.IDReport, Report.Name, cboPrinters.SelectedItem.DisplayText, False, False, "", 0, 0, "", False, False, "", InterfaceDefinition.ClassesVirtualPrintServer.Enums.PrintCopyTypes.Default, InterfaceDefinition.ClassesVirtualPrintServer.Enums.DuplexType.Simplex))
-                            InterfaceDefinition.ClassesVirtualPrintServer.UI.SavePrinterMappings(Current.ServerSettings.DataFolderPath & "\" & Ixleza.GUID & "\mappings.cfg", Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(Ixleza.GUID).PrinterMappings, Trim(My.Computer.Name), Database.Connection(Ixleza))
+                            InterfaceDefinition.ClassesVirtualPrintServer.UI.SavePrinterMappings(Current.ServerSettings.DataFolderPath & "\" & Ixleza.GUID & "\mappings.cfg", Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(Ixleza.GUID).PrinterMappings, Current.GetPCIdentifikator, Database.Connection(Ixleza))
                     End Select
                 End If
             End If
@@ -645,7 +645,7 @@ Public Class frmMain
                     iAdd.ShowDialog()
                 Case True
                     Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(Ixleza.GUID).PrinterMappings.Add(New InterfaceDefinition.ClassesVirtualPrintServer.PrinterMapping(Report.IDReport, Report.Name, cboPrinters.SelectedItem.DisplayText, False, False, "", 0, 0, "", False, False, "", InterfaceDefinition.ClassesVirtualPrintServer.Enums.PrintCopyTypes.Default, InterfaceDefinition.ClassesVirtualPrintServer.Enums.DuplexType.Simplex))
-                    InterfaceDefinition.ClassesVirtualPrintServer.UI.SavePrinterMappings(Current.ServerSettings.DataFolderPath & "\" & Ixleza.GUID & "\mappings.cfg", Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(Ixleza.GUID).PrinterMappings, Trim(My.Computer.Name), Database.Connection(Ixleza))
+                    InterfaceDefinition.ClassesVirtualPrintServer.UI.SavePrinterMappings(Current.ServerSettings.DataFolderPath & "\" & Ixleza.GUID & "\mappings.cfg", Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(Ixleza.GUID).PrinterMappings, Current.GetPCIdentifikator, Database.Connection(Ixleza))
             End Select
         End If
         ' Unless MappingLocked is set, the mapping follows the printer chosen in the combo and is
@@ -654,7 +654,7 @@ Public Class frmMain
         Else
             If Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(Ixleza.GUID).PrinterMappings.ItembyIDReport(Report.IDReport).LocalPrinter <> cboPrinters.SelectedItem.DisplayText Then
                 Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(Ixleza.GUID).PrinterMappings.ItembyIDReport(Report.IDReport).LocalPrinter = cboPrinters.SelectedItem.DisplayText
-                InterfaceDefinition.ClassesVirtualPrintServer.UI.SavePrinterMappings(Current.ServerSettings.DataFolderPath & "\" & Ixleza.GUID & "\mappings.cfg", Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(Ixleza.GUID).PrinterMappings, Trim(My.Computer.Name), Database.Connection(Ixleza))
+                InterfaceDefinition.ClassesVirtualPrintServer.UI.SavePrinterMappings(Current.ServerSettings.DataFolderPath & "\" & Ixleza.GUID & "\mappings.cfg", Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(Ixleza.GUID).PrinterMappings, Current.GetPCIdentifikator, Database.Connection(Ixleza))
             End If
         End If
 

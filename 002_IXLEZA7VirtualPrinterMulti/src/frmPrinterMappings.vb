@@ -193,7 +193,7 @@ Public Class frmPrinterMappings
         ' D:\Srv\K\mappings.cfg. The mappings list itself is not reloaded from disk here, so the
         ' grid shows what is in memory.
         UI.SavePrinterMappings(Current.ServerSettings.DataFolderPath & "\" & cboIxlezaConnections.SelectedItem.DataValue & "\mappings.cfg", _
-            Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(cboIxlezaConnections.SelectedItem.DataValue).PrinterMappings, Trim(My.Computer.Name), IXLEZA._7.VirtualPrinterMulti.Core.Database.Connection(Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(cboIxlezaConnections.SelectedItem.DataValue)))
+            Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(cboIxlezaConnections.SelectedItem.DataValue).PrinterMappings, Current.GetPCIdentifikator, IXLEZA._7.VirtualPrinterMulti.Core.Database.Connection(Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(cboIxlezaConnections.SelectedItem.DataValue)))
         Nacist()
 
     End Sub
