@@ -1,4 +1,6 @@
 Imports System.IO
+Imports System.Windows.Forms
+Imports IXLEZA._7.VirtualPrinterMulti
 Imports IXLEZA._7.VirtualPrinterMulti.Core
 Imports Xunit
 
@@ -28,6 +30,26 @@ Public Class P01_StartTests
         Assert.Equal(New Date(2024, 2, 1, 10, 0, 0), Loaded.ReportDefinitions.ItembyIDReport(7).TimeStamp)
         Assert.Equal("PDF", Loaded.PrinterMappings.ItembyIDReport(7).LocalPrinter)
         Assert.Contains("Testovací DB", ProgramFixture.Log(Main))
+    End Sub
+
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub StartMinimizedStartsInTheTray(ByVal Minimized As Boolean)
+        F.WriteConfig(F.NewConnection())
+        Current.ServerSettings.StartMinimized = Minimized
+        Settings.UI.SaveServerSettings()
+        Current.ServerSettings = Settings.UI.LoadServerSettings()
+        Dim Main = ProgramFixture.Launch()
+        ' The application framework shows the main form once it is created.
+        Main.Show()
+        Application.DoEvents()
+        Try
+            Assert.Equal(Not Minimized, Main.Visible)
+            Assert.True(CType(GetType(frmMain).GetField("_iTimer", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Main), Timer).Enabled)
+        Finally
+            Main.Hide()
+        End Try
     End Sub
 
     <Fact>

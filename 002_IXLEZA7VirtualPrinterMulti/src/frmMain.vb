@@ -39,6 +39,8 @@ Public Class frmMain
         InitializeSystem()
 
         Nacist()
+        ' Started minimized: the form goes to the tray once the application framework has shown it.
+        If Current.ServerSettings.StartMinimized Then AddHandler Shown, AddressOf FormHide
     End Sub
 
     ''' <summary>
