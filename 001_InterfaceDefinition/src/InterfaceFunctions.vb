@@ -25,4 +25,15 @@ Public Class InterfaceFunctions
         Return "/" & type & "/" & slug & "-" & id
     End Function
 
+    ''' <summary>
+    ''' Removes "]]>" until none is left, so the value cannot end a CDATA section early: "a]]]>>b"
+    ''' gives "ab". value must not be Nothing.
+    ''' </summary>
+    Public Shared Function RemoveCDataEnd(ByVal value As String) As String
+        Do While value.Contains("]]>")
+            value = value.Replace("]]>", "")
+        Loop
+        Return value
+    End Function
+
 End Class

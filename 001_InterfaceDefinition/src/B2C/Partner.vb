@@ -48,7 +48,7 @@ Namespace B2C
         Dim nameElement As XmlElement = doc.CreateElement("Name")
         ' Every "]]>" is removed before wrapping so the value cannot close the CDATA section
         ' early; "a]]>b" is written as "ab". Name must not be Nothing or Replace throws.
-        nameElement.InnerXml = "<![CDATA[" + Me.Name.Replace("]]>", "") + "]]>"
+        nameElement.InnerXml = "<![CDATA[" + InterfaceFunctions.RemoveCDataEnd(Me.Name) + "]]>"
 
         root.AppendChild(idElement)
         root.AppendChild(nameElement)
@@ -131,20 +131,20 @@ End Class
         Dim root As XmlElement = doc.CreateElement(elementName)
 
         Dim nameElement As XmlElement = doc.CreateElement("Name")
-        nameElement.InnerXml = "<![CDATA[" + Me.Name.Replace("]]>", "") + "]]>"
+        nameElement.InnerXml = "<![CDATA[" + InterfaceFunctions.RemoveCDataEnd(Me.Name) + "]]>"
         root.AppendChild(nameElement)
 
 
         Dim cityElement As XmlElement = doc.CreateElement("City")
-        cityElement.InnerXml = "<![CDATA[" + Me.City.Replace("]]>", "") + "]]>"
+        cityElement.InnerXml = "<![CDATA[" + InterfaceFunctions.RemoveCDataEnd(Me.City) + "]]>"
         root.AppendChild(cityElement)
 
         Dim streetElement As XmlElement = doc.CreateElement("Street")
-        streetElement.InnerXml = "<![CDATA[" + Me.Street.Replace("]]>", "") + "]]>"
+        streetElement.InnerXml = "<![CDATA[" + InterfaceFunctions.RemoveCDataEnd(Me.Street) + "]]>"
         root.AppendChild(streetElement)
 
         Dim zipElement As XmlElement = doc.CreateElement("Zip")
-        zipElement.InnerXml = "<![CDATA[" + Me.Zip.Replace("]]>", "") + "]]>"
+        zipElement.InnerXml = "<![CDATA[" + InterfaceFunctions.RemoveCDataEnd(Me.Zip) + "]]>"
         root.AppendChild(zipElement)
 
         ' Country must not be Nothing. The constructor gives it an unset IDNamePair, which is
@@ -398,23 +398,23 @@ End Class
         root.AppendChild(Me.DeliveryAddress.ToXml("DeliveryAddress", doc))
 
         Dim emailElement As XmlElement = doc.CreateElement("Email")
-        emailElement.InnerXml = "<![CDATA[" + Me.Email.Replace("]]>", "") + "]]>"
+        emailElement.InnerXml = "<![CDATA[" + InterfaceFunctions.RemoveCDataEnd(Me.Email) + "]]>"
         root.AppendChild(emailElement)
 
         Dim phoneElement As XmlElement = doc.CreateElement("Phone")
-        phoneElement.InnerXml = "<![CDATA[" + Me.Phone.Replace("]]>", "") + "]]>"
+        phoneElement.InnerXml = "<![CDATA[" + InterfaceFunctions.RemoveCDataEnd(Me.Phone) + "]]>"
         root.AppendChild(phoneElement)
 
         Dim icElement As XmlElement = doc.CreateElement("IC")
-        icElement.InnerXml = "<![CDATA[" + Me.IC.Replace("]]>", "") + "]]>"
+        icElement.InnerXml = "<![CDATA[" + InterfaceFunctions.RemoveCDataEnd(Me.IC) + "]]>"
         root.AppendChild(icElement)
 
         Dim dicElement As XmlElement = doc.CreateElement("DIC")
-        dicElement.InnerXml = "<![CDATA[" + Me.DIC.Replace("]]>", "") + "]]>"
+        dicElement.InnerXml = "<![CDATA[" + InterfaceFunctions.RemoveCDataEnd(Me.DIC) + "]]>"
         root.AppendChild(dicElement)
 
         Dim icdphElement As XmlElement = doc.CreateElement("ICDPH")
-        icdphElement.InnerXml = "<![CDATA[" + Me.ICDPH.Replace("]]>", "") + "]]>"
+        icdphElement.InnerXml = "<![CDATA[" + InterfaceFunctions.RemoveCDataEnd(Me.ICDPH) + "]]>"
         root.AppendChild(icdphElement)
 
         root.AppendChild(Me.Transport.ToXml("Transport", doc))
@@ -443,7 +443,7 @@ End Class
         root.AppendChild(transportsElement)
 
         Dim commentElement As XmlElement = doc.CreateElement("Comment")
-        commentElement.InnerXml = "<![CDATA[" + Me.Comment.Replace("]]>", "") + "]]>"
+        commentElement.InnerXml = "<![CDATA[" + InterfaceFunctions.RemoveCDataEnd(Me.Comment) + "]]>"
         root.AppendChild(commentElement)
 
         Dim loginElement As XmlElement = doc.CreateElement("Login")
