@@ -611,8 +611,8 @@ Namespace ClassesVirtualPrintServer
             End Try
         End Sub
         ''' <summary>
-        ''' Same update keyed by the row ID. Exceptions are dropped and the connection is closed in
-        ''' the same way.
+        ''' Same update keyed by the row ID. Exceptions are passed to the caller, and the
+        ''' connection is closed in the same way.
         ''' </summary>
         Public Shared Sub SavePrinterMappingsToDBByIDRecord(data As Xml.XmlDocument, MappingsDate As DateTime, ID As Integer, Con As SqlClient.SqlConnection)
             Dim Cmd As New SqlClient.SqlCommand
@@ -627,6 +627,7 @@ Namespace ClassesVirtualPrintServer
 
                 Cmd.ExecuteNonQuery()
             Catch ex As Exception
+                Throw
             Finally
                 If Cmd.Transaction IsNot Nothing Then Cmd.Transaction.Dispose()
                 If Cmd.Connection IsNot Nothing Then Cmd.Connection.Close()
@@ -644,10 +645,12 @@ Namespace ClassesVirtualPrintServer
                 Cmd.Parameters.AddWithValue("@VirtualServer", If(VirtualServerName, ""))
                 Dim Data As Date = Date.MinValue
                 Try
-                    ' When no row matches, ExecuteScalar returns Nothing and CDate turns that into
-                    ' Date.MinValue, so the result is 0001-01-01 rather than NullDate. Only a NULL
-                    ' column or an unconvertible value reaches the Catch and gives NullDate.
-                    Data = CDate(Cmd.ExecuteScalar())
+                    ' When no row matches, ExecuteScalar returns Nothing and the result is
+                    ' NullDate. A NULL column or an unconvertible value reaches the Catch and
+                    ' also gives NullDate.
+                    Dim Res As Object = Cmd.ExecuteScalar()
+                    If Res Is Nothing Then Return NullDate
+                    Data = CDate(Res)
                     ' Drops the milliseconds, e.g. 14:05:09.730 becomes 14:05:09. This puts the
                     ' column value at the whole-second precision of the date written as text in
                     ' the XML.
