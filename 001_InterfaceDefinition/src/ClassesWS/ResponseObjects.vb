@@ -76,7 +76,7 @@ Namespace ClassesWS
         <Runtime.Serialization.DataMember()> Public Property DateStart As Date = Date.MinValue
         <Runtime.Serialization.DataMember()> Public Property DateEnd As Date = Date.MinValue
 
-        Public Sub New(d As String, m As String, y As String, type As Boolean, id As Integer, name As String, date_main As Date, description As String, priority As Integer, date_start As Date, date_end As Date)
+        Public Sub New(d As String, m As String, y As String, type As Integer, id As Integer, name As String, date_main As Date, description As String, priority As Integer, date_start As Date, date_end As Date)
             Me.D = d
             Me.M = m
             Me.Y = y
