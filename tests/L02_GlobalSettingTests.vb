@@ -58,7 +58,7 @@ Public Class L02_GlobalSettingTests
     End Sub
 
     <Fact>
-    Public Sub BasketImportTypesDefaultsParsingAndAppending()
+    Public Sub BasketImportTypesDefaultsParsingAndReplacing()
         Dim defaults As New GlobalSettingClass()
         Assert.Equal(New Enums.EshopBasketImportType() {Enums.EshopBasketImportType.Semicolon_CodeAmount, Enums.EshopBasketImportType.Semicolon_CodeManufacturerAmount,
                       Enums.EshopBasketImportType.Tabulator_CodeAmount, Enums.EshopBasketImportType.Semicolon_IndexPrefixAmount,
@@ -68,7 +68,7 @@ Public Class L02_GlobalSettingTests
         gs.SetBasketImportTypes("4;x;9;;1")
         Assert.Equal(New Enums.EshopBasketImportType() {Enums.EshopBasketImportType.Semicolon_EANAmount, Enums.EshopBasketImportType.Semicolon_CodeManufacturerAmount}, gs.GetBasketImportTypes().ToArray())
         gs.SetBasketImportTypes("2")
-        Assert.Equal(3, gs.GetBasketImportTypes().Count)
+        Assert.Equal(New Enums.EshopBasketImportType() {Enums.EshopBasketImportType.Tabulator_CodeAmount}, gs.GetBasketImportTypes().ToArray())
 
         Dim none As New GlobalSettingClass()
         none.SetBasketImportTypes("a;;b")

@@ -845,6 +845,7 @@ Public Class GlobalSettingClass
 
     Private _EnforceOrderConfirmTradingTerms As Object = False
 
+    <NonSerialized()>
     Dim _XmlFeedProperties As XmlNode
 
     Dim _UseToleranceDaysLimitWhenInDebt As Boolean = False
@@ -1532,12 +1533,13 @@ Public Class GlobalSettingClass
     End Function
 
     ''' <summary>
-    ''' Appends to the existing list and never clears it. A second call adds the parsed types again,
-    ''' so the list can hold duplicates.
+    ''' Clears the existing list and fills it again from the given value.
     ''' </summary>
     Public Sub SetBasketImportTypes(value As String)
         If BasketImportTypes Is Nothing Then
             BasketImportTypes = New List(Of Enums.EshopBasketImportType)
+        Else
+            BasketImportTypes.Clear()
         End If
         ' Null or empty input yields the five default import formats. Input whose parts are all
         ' rejected leaves the list empty instead of falling back to the defaults. For example,
