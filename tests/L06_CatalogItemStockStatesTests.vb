@@ -39,6 +39,7 @@ Public Class L06_CatalogItemStockStatesTests
         Assert.Equal(111.0, st.StavOstatnichSkladu(1))
         Assert.Equal(4.0, st.StavOstatnichSkladuMimoDS(1, ss))
         Assert.Equal(0.0, st.StavSkladu(5))
+        Assert.Equal(111.0, st.StavSkladu)
     End Sub
 
     <Fact>
@@ -102,6 +103,9 @@ Public Class L06_CatalogItemStockStatesTests
         Assert.Equal(14.0, st.StavDSSkladu(ss))
         Assert.Equal(">10", st.StavDSSkladVcetneOmezeni(ss, StockViewTypes.NumberTo10, StockViewTypes.ViewAll))
         Assert.Equal("14", st.StavDSSkladVcetneOmezeni(ss, StockViewTypes.ViewAll, StockViewTypes.NumerTo5))
+        Dim supplierOnly As CatalogItemStockStates = States(1, 1)
+        supplierOnly.Sklad_Dodavatel_Dispozice = 7
+        Assert.Equal(">5", supplierOnly.StavDSSkladVcetneOmezeni(ss, StockViewTypes.UseGlobalSetting, StockViewTypes.NumerTo5))
 
         ' Negative supplier stock is not subtracted.
         st.Sklad_Dodavatel_Dispozice = -5

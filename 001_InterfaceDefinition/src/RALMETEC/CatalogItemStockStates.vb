@@ -231,7 +231,7 @@ Namespace RALMETEC
                     stavCeleho += stav
                 Next
 
-                Return CDbl(stavCeleho + Me.Sklad_Dodavatel_Dispozice > 0)
+                Return CDbl(stavCeleho + Me.Sklad_Dodavatel_Dispozice)
             End Get
         End Property
 
@@ -484,6 +484,7 @@ Namespace RALMETEC
                     End Try
                 End If
 
+                If userStockViewType = InterfaceDefinition.Enums.StockViewTypes.UseGlobalSetting Then userStockViewType = globalStockViewType
                 Select Case userStockViewType
 
                     Case InterfaceDefinition.Enums.StockViewTypes.NumberTo10
