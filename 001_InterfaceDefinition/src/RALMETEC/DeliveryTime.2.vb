@@ -86,7 +86,7 @@ Namespace RALMETEC
                     dodavkaC = dodavka
                 Else
                     'najopotrebnejsia dodavka
-                    If dodavka.GetFirstValidStartStop(ted).StopTime < dodavkaC.GetFirstValidStartStop(ted).StartTime Then dodavkaC = dodavka
+                    If dodavka.GetFirstValidStartStop(ted).StopTime < dodavkaC.GetFirstValidStartStop(ted).StopTime Then dodavkaC = dodavka
                 End If
             Next
             Return dodavkaC
