@@ -82,7 +82,7 @@ Public Class L07_DeliveryTimeTests
     <Fact>
     Public Sub RunTextNamesTypeDaysAndTimes()
         Dim branch As New DeliveryTime(1, 5, 12, 7, 5, 2, 0, True, False, True, False, True, False, False, -1)
-        Assert.Equal("stredisko:5, stredisko:12: P-S-P-- 07:05 - 02:00", branch.ToString())
+        Assert.Equal("stredisko:5, dodavatel:12: P-S-P-- 07:05 - 02:00", branch.ToString())
         Dim supplier As New DeliveryTime(2, 5, 12, 14, 30, 0, 45, False, True, False, True, False, True, True, 3)
         Assert.Equal("dodavatel:12_3; -Ú-Č-SN 14:30 - 00:45", supplier.ToString())
         Assert.Equal("spatny typ:9", New DeliveryTime(9, 5, 12, 0, 0, 0, 0, False, False, False, False, False, False, False, -1).ToString())

@@ -443,7 +443,7 @@ Namespace RALMETEC
         ' The Branch type prints IDStredisko and IDDodavatel. The second time pair is the window
         ' length, not an end time, so 14:30 with a 2 h window prints as "14:30 - 02:00". The
         ' {n:00} format pads to two digits, so 7 and 5 print as "07:05".
-        If IDTyp = Val(DeliveryTimeTypes.Branch) Then Return String.Format("stredisko:{0}, stredisko:{1}: {2} {3:00}:{4:00} - {5:00}:{6:00}", Me.IDStredisko, Me.IDDodavatel, Me.ValidDaysToString, Me.TimeFromHour, Me.TimeFromMinute, Me.DeliveryHour, Me.DeliveryMinute)
+        If IDTyp = Val(DeliveryTimeTypes.Branch) Then Return String.Format("stredisko:{0}, dodavatel:{1}: {2} {3:00}:{4:00} - {5:00}:{6:00}", Me.IDStredisko, Me.IDDodavatel, Me.ValidDaysToString, Me.TimeFromHour, Me.TimeFromMinute, Me.DeliveryHour, Me.DeliveryMinute)
         ' The Supplier type prints the supplier and its branch joined by "_", for example
         ' "dodavatel:12_-1" when no branch is set.
         If IDTyp = Val(DeliveryTimeTypes.Supplier) Then Return String.Format("dodavatel:{0}_{1}; {2} {3:00}:{4:00} - {5:00}:{6:00}", Me.IDDodavatel, Me.IDDodavatelPobocka, Me.ValidDaysToString, Me.TimeFromHour, Me.TimeFromMinute, Me.DeliveryHour, Me.DeliveryMinute)
