@@ -30,7 +30,7 @@ Public Class DeliveryTimes2CustomerList
                     closest = sDelivery
                 End If
             Else
-                If sTime < closest.GetFirstValidStartStop(cas).StartTime Then
+                If cas < sTime AndAlso sTime < closest.GetFirstValidStartStop(cas).StartTime Then
                     closest = sDelivery
                 End If
             End If
