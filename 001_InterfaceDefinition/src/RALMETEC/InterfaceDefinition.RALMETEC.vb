@@ -445,7 +445,7 @@ Namespace RALMETEC
         Implements System.Collections.IEnumerable, System.Collections.IEnumerator
         Private iList As New Collection
         Private iListGroups As New Collection
-        Private position As Integer = 1
+        Private position As Integer = 0
         Sub Add(ByVal Item As SortimentGroupSelectorListItem)
             ' A duplicate group ID is ignored, and the first item added keeps its place.
             If Not iList.Contains(Item.ID) Then iList.Add(Item, Item.ID)
@@ -508,10 +508,10 @@ Namespace RALMETEC
         'Enumerator-Methoden
         Public Function MoveNext() As Boolean Implements System.Collections.IEnumerator.MoveNext
             position += 1
-            Return (position < iList.Count)
+            Return (position <= iList.Count)
         End Function
         Public Sub Reset() Implements System.Collections.IEnumerator.Reset
-            position = -1
+            position = 0
         End Sub
         ReadOnly Property Current() As Object Implements System.Collections.IEnumerator.Current
             Get
