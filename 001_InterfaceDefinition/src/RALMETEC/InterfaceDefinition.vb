@@ -430,7 +430,7 @@ Namespace RALMETEC
         Dim iListGroups As New Collection
 
         Public Sub New()
-            _pos = -1
+            _pos = 0
         End Sub
         Public Sub Add(ByVal Item As TecDocModelSelectorListItem)
             ' Item.IDLong is new on each read, so this check never matches and the item is always
@@ -552,7 +552,7 @@ Namespace RALMETEC
             End Get
         End Property
 
-        Private _pos As Integer = -1 ' Zeiger zu Beginn auf vor die erste Zeile
+        Private _pos As Integer = 0 ' Zeiger zu Beginn auf vor die erste Zeile
         Public Function MoveNext() As Boolean Implements IEnumerator.MoveNext
             If _pos < iList.Count Then
                 _pos += 1
@@ -562,7 +562,7 @@ Namespace RALMETEC
             End If
         End Function
         Public Sub Reset() Implements IEnumerator.Reset
-            _pos = -1
+            _pos = 0
         End Sub
         ''' <summary>
         ''' For Each uses the Collection's enumerator returned here, so MoveNext, Current and Reset
@@ -756,14 +756,14 @@ Namespace RALMETEC
             End Get
         End Property
 
-        Dim position As Integer = 1
+        Dim position As Integer = 0
         Public Function MoveNext() As Boolean Implements System.Collections.IEnumerator.MoveNext
             position += 1
-            Return (position < iList.Count)
+            Return (position <= iList.Count)
         End Function
 
         Public Sub Reset() Implements System.Collections.IEnumerator.Reset
-            position = -1
+            position = 0
         End Sub
 
         Public ReadOnly Property Current As Object Implements System.Collections.IEnumerator.Current
