@@ -891,10 +891,12 @@ Public Class Basket_ProductAmountInfo
     Private iPartID As Integer
     Private iQuantityText As String
     ''' <summary>
-    ''' Amount is stored as Integer even though it is passed in and returned as Decimal, so any
-    ''' fraction is lost.
+    ''' Amount is stored as its whole part in iAmount and its remaining fraction in
+    ''' iAmountFraction, and returned as their sum.
     ''' </summary>
     Private iAmount As Integer
+    <System.Runtime.Serialization.OptionalField()> _
+    Private iAmountFraction As Decimal
     Private iAmountQualColID As Integer
     Private iAmountQualColText As String
 
@@ -905,8 +907,8 @@ Public Class Basket_ProductAmountInfo
     End Property
     Public ReadOnly Property Amount() As Decimal
         Get
-            ' Always returns a whole number, for example 3 becomes 3.0.
-            Return CType(iAmount, Decimal)
+            ' Whole part plus fraction, for example 1 and 0.5 give 1.5.
+            Return CType(iAmount, Decimal) + iAmountFraction
         End Get
     End Property
     Public ReadOnly Property QuantityText() As String
@@ -927,9 +929,10 @@ Public Class Basket_ProductAmountInfo
     Public Sub New(ByVal PartID As Integer, ByVal QuantityText As String, ByVal Amount As Decimal, ByVal AmountQualColID As Integer, ByVal AmountQualColText As String)
         iPartID = PartID
         iQuantityText = QuantityText
-        ' CInt rounds half to even: 2.5 becomes 2, 3.5 becomes 4 and 2.4 becomes 2. Values outside
+        ' The whole part is kept in iAmount and the rest in iAmountFraction. Values outside
         ' the Integer range throw OverflowException.
-        iAmount = CInt(Amount)
+        iAmount = CInt(Decimal.Truncate(Amount))
+        iAmountFraction = Amount - iAmount
         iAmountQualColID = AmountQualColID
         iAmountQualColText = AmountQualColText
     End Sub
