@@ -124,7 +124,7 @@ Namespace RALMETEC
             iCarEngineID = CarEngineID
             iTecDocNumber = TecDocNumber
             iSystemNumber = SystemNumber
-            iDatum = Datum
+            iDatum = Now
             iIDSPZ = IDSPZ
             iValid = True
         End Sub
