@@ -730,7 +730,7 @@ Namespace RALMETEC
     <Serializable>
     Public Class CrossItemList
         Implements IEnumerable, IEnumerator
-        Private position As Integer = 1
+        Private position As Integer = 0
         Private iList As New Collection
 
 #Region "--- List specific code"
@@ -789,15 +789,15 @@ Namespace RALMETEC
         'Enumerator
         Public Function MoveNext() As Boolean Implements System.Collections.IEnumerator.MoveNext
 
-            ' Current reads iList(position) from the 1-based Collection, and position starts at 1.
+            ' Current reads iList(position) from the 1-based Collection, and position starts at 0.
             position += 1
-            Return (position < iList.Count)
+            Return (position <= iList.Count)
 
         End Function 'MoveNext
 
         Public Sub Reset() Implements System.Collections.IEnumerator.Reset
 
-            position = -1
+            position = 0
 
         End Sub 'Reset
 
