@@ -44,19 +44,20 @@ Namespace RALMETECAdministrator
         Property Discount As Double = 0.0
         Property MinMargin As Double = 0.0
         ''' <summary>
-        ''' This overload stores level in _level, not in Type, so Type stays _unknown and MinMargin
-        ''' stays 0.0. Assigning _ID, _Path and _Discount writes the property backing fields
+        ''' This overload stores level in _level and in Type; MinMargin
+        ''' stays 0.0. Assigning _ID, _Type, _Path and _Discount writes the property backing fields
         ''' directly.
         ''' </summary>
         Sub New(ByVal id As Integer, ByVal level As UrovenSkladu, ByVal path As String, ByVal discount As Double)
             Me._ID = id
             Me._level = level
+            Me._Type = level
             Me._Path = path
             Me._Discount = discount
         End Sub
 
         ''' <summary>
-        ''' Unlike the four-argument overload, this one sets Type and MinMargin as well.
+        ''' Unlike the four-argument overload, this one sets MinMargin as well.
         ''' </summary>
         Sub New(ByVal id As Integer, ByVal type As InterfaceDefinition.Produkty.Enums.UrovenSkladu, ByVal path As String, ByVal discount As Double, minMargin As Double)
             Me.ID = id
