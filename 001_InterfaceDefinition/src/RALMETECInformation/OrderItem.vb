@@ -1,4 +1,5 @@
 Imports System.Collections.Generic
+Imports System.Runtime.Serialization
 
 Namespace RALMETECInformation
   ''' <summary>
@@ -38,13 +39,18 @@ Namespace RALMETECInformation
     ''' </summary>
     Private iHistoryInfo As New RALMETEC.SearchHistoryItemDescriptor("", "")
     ''' <summary>
-    ''' Stock slots and surcharges are not serialized, so a deserialized item has Nothing in these
-    ''' fields.
+    ''' Stock slots and surcharges are not serialized, so a deserialized item has Nothing in the
+    ''' stock slots and an empty surcharge list.
     ''' </summary>
     <NonSerialized> Private iPellanexSklad01 As PellanexStock
     <NonSerialized> Private iPellanexSklad02 As PellanexStock
     <NonSerialized> Private iPellanexSklad03 As PellanexStock
     <NonSerialized> Private iPriplatek As New List(Of Double)
+
+    <OnDeserialized>
+    Private Sub OnDeserializedPriplatek(context As StreamingContext)
+      If iPriplatek Is Nothing Then iPriplatek = New List(Of Double)
+    End Sub
 
     ''' <summary>
     ''' Returns the live list typed as read-only. Later AddPriplatek calls show up through it. Order
