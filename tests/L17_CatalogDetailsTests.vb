@@ -81,7 +81,7 @@ Public Class L17_CatalogDetailsTests
 
     <Fact>
     Public Sub LaximoUnitsUseHttpsAndResultsFindItemsByCode()
-        Assert.Equal("https://img.example.test/unit/a.png", New LaximoUnit(1, "U1", "Unit", "HTTP://Img.Example.test/unit/A.png", "ssd").ImageUrl)
+        Assert.Equal("https://Img.Example.test/unit/A.png", New LaximoUnit(1, "U1", "Unit", "HTTP://Img.Example.test/unit/A.png", "ssd").ImageUrl)
         Assert.Equal("https://Img.test/B.png", New LaximoUnit(1, "U1", "Unit", "https://Img.test/B.png", "ssd").ImageUrl)
         Dim u As New LaximoUnit(2, "U2", "Unit", "note", "http://x/y", "ssd", New List(Of LaximoDetail), Nothing)
         Assert.Equal("https://x/y", u.ImageUrl)

@@ -10,17 +10,19 @@ Namespace RALMETECLaximo
         Public Property ImageMap As New List(Of LaximoImageMap)
 
         ''' <summary>
-        ''' imageUrl must not be Nothing, because Contains is called on it unguarded.
+        ''' imageUrl must not be Nothing, because StartsWith is called on it unguarded.
         ''' </summary>
         Sub New(ByVal id As Int32, ByVal code As String, ByVal name As String, ByVal imageUrl As String, ByVal ssd As String)
             Me.ID = id
             Me.Code = code
             Me.Name = name
             Me.Note = Note
-            If (imageUrl.Contains("https")) Then
+            If (imageUrl.StartsWith("https", StringComparison.OrdinalIgnoreCase)) Then
                 Me.ImageUrl = imageUrl
+            ElseIf (imageUrl.StartsWith("http", StringComparison.OrdinalIgnoreCase)) Then
+                Me.ImageUrl = "https" & imageUrl.Substring(4)
             Else
-                Me.ImageUrl = imageUrl.ToLower().Replace("http", "https")
+                Me.ImageUrl = imageUrl
             End If
             Me.SSD = ssd
         End Sub
@@ -33,10 +35,12 @@ Namespace RALMETECLaximo
             Me.Code = code
             Me.Name = name
             Me.Note = note
-            If (imageUrl.Contains("https")) Then
+            If (imageUrl.StartsWith("https", StringComparison.OrdinalIgnoreCase)) Then
                 Me.ImageUrl = imageUrl
+            ElseIf (imageUrl.StartsWith("http", StringComparison.OrdinalIgnoreCase)) Then
+                Me.ImageUrl = "https" & imageUrl.Substring(4)
             Else
-                Me.ImageUrl = imageUrl.ToLower().Replace("http", "https")
+                Me.ImageUrl = imageUrl
             End If
             Me.SSD = ssd
             ' The given lists replace the empty defaults, so a Nothing argument leaves Details or
