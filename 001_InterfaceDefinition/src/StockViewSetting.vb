@@ -1,4 +1,5 @@
 Imports System.Web
+Imports System.Runtime.Serialization
 Imports InterfaceDefinition.Enums
 
 ''' <summary>
@@ -106,11 +107,16 @@ Public Class StockViewSetting
 
 	''' <summary>
 	''' Because this field is NonSerialized, it is Nothing after binary deserialization, since field
-	''' initializers do not run then. Translations are not carried over, and Add or Get would then
-	''' fail.
+	''' initializers do not run then. Translations are not carried over, so the dictionary is
+	''' recreated empty after deserialization.
 	''' </summary>
 	<NonSerialized()>
 	Private _translateStock As New Dictionary(Of String, String)
+
+	<OnDeserialized()>
+	Private Sub RestoreTranslateStock(context As StreamingContext)
+		If _translateStock Is Nothing Then _translateStock = New Dictionary(Of String, String)
+	End Sub
 
 	Public Sub AddStockTranslate(id As Integer, idLang As Integer, translate As String)
 		' The key joins both IDs, so warehouse 5 in language 2 gives "5_2". Adding the same pair
