@@ -31,8 +31,8 @@ Public Class L03_Web2ConfigurationTests
 
             Assert.Equal(WEB2Configuration.EshopTypes.Other, cf.EShopType)
             Assert.Equal("Hart Praha", cf.HartStockTitle)
-            ' Fixed order CZ, SK, PL, GB, FR, DE; NL has no entry.
-            Assert.Equal({"CZ", "DE"}, cf.TecDocLanguages)
+            ' Fixed order CZ, SK, PL, GB, FR, DE, NL.
+            Assert.Equal({"CZ", "DE", "NL"}, cf.TecDocLanguages)
             Assert.True(cf.CmsEnabled)
             ' Settings absent from the file keep their defaults.
             Assert.Equal(37, cf.CatalogAuDaConManufacturer)

@@ -331,6 +331,7 @@ Public Class WEB2Configuration
             If TecDocCountryGB Then countries.Add("GB")
             If TecDocCountryFR Then countries.Add("FR")
             If TecDocCountryDE Then countries.Add("DE")
+            If TecDocCountryNL Then countries.Add("NL")
 
             Return countries
         End Get
