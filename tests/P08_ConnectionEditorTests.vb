@@ -56,6 +56,11 @@ Public Class P08_ConnectionEditorTests
         Click(e, "btnOK_Click")
         Assert.Equal(1, Current.ServerSettings.IxlezaConnections.Pocet)
         Assert.Equal("Sklad 2", Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(Loaded.GUID).Nazev)
+
+        ' A password with accents reads back as it was typed.
+        Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(Loaded.GUID).SQLPass = "heslíčko"
+        Settings.UI.SaveServerSettings()
+        Assert.Equal("heslíčko", Settings.UI.LoadServerSettings().IxlezaConnections.IxlezaConnectionByKey(Loaded.GUID).SQLPass)
     End Sub
 
     <Fact>

@@ -37,7 +37,7 @@ Public Class Crypto
         DES.Key = MD5Hash(key)
         DES.Mode = CipherMode.ECB
 
-        Dim Buffer As Byte() = ASCIIEncoding.ASCII.GetBytes(stringToEncrypt)
+        Dim Buffer As Byte() = Encoding.UTF8.GetBytes(stringToEncrypt)
         Return Convert.ToBase64String(DES.CreateEncryptor().TransformFinalBlock(Buffer, 0, Buffer.Length))
     End Function
 
@@ -53,7 +53,7 @@ Public Class Crypto
         DES.Mode = CipherMode.ECB
 
         Dim Buffer As Byte() = Convert.FromBase64String(encryptedString)
-        Return ASCIIEncoding.ASCII.GetString(DES.CreateDecryptor().TransformFinalBlock(Buffer, 0, Buffer.Length))
+        Return Encoding.UTF8.GetString(DES.CreateDecryptor().TransformFinalBlock(Buffer, 0, Buffer.Length))
     End Function
 End Class
 End Namespace
