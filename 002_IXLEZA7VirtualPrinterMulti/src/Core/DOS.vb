@@ -52,9 +52,9 @@ Public Class TextPrinter
                 count += 1
             End While
             ' If there are more lines, print another page.
-            If iline IsNot Nothing Then
-                ' iline still holds the last line drawn when the page filled up, which means text
-                ' remains; Nothing means the reader ran out.
+            If iline IsNot Nothing AndAlso iStreamForPrint.Peek() <> -1 Then
+                ' iline still holds the last line drawn when the page filled up; text remains only
+                ' if the reader has more to read. Nothing means the reader ran out.
                 e.HasMorePages = True
             Else
                 e.HasMorePages = False
@@ -212,6 +212,7 @@ Public Class RawPrinter
 
             ' Free the unmanaged memory that you allocated earlier.
             Marshal.FreeCoTaskMem(pUnmanagedBytes)
+            br.Close()
 
             Select Case PrintResponse.Status
                 Case StatusEnum.OK
