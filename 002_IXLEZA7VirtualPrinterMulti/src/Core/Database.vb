@@ -44,6 +44,7 @@ Public Class Database
                 Command.Dispose()
                 Return cnIxleza
             Catch ex As Exception
+                cnIxleza.Close()
                 ' Attempts run from the given number up to 5, so a call starting at 0 tries six
                 ' times with no pause between tries.
                 If Attempt < 5 Then
@@ -78,6 +79,7 @@ Public Class Database
                 Command.Dispose()
                 Return cnIxleza
             Catch ex As Exception
+                cnIxleza.Close()
                 If Attempt < 5 Then
                     Return ConnectionFiles(Attempt + 1, Ixleza)
                 End If
@@ -236,7 +238,10 @@ Public Class Database
         s = Replace(Replace(Replace(s, "'", "''"), "[", ""), "]", "")
         ' MaxLen of 0 or less means no truncation. Truncation runs last, so doubled quotes count
         ' toward MaxLen.
-        If s.Length > MaxLen And MaxLen > 0 Then s = Left(s, MaxLen)
+        If s.Length > MaxLen And MaxLen > 0 Then
+            s = Left(s, MaxLen)
+            If (s.Length - s.TrimEnd("'"c).Length) Mod 2 = 1 Then s = Left(s, s.Length - 1)
+        End If
         Return s
     End Function
 
