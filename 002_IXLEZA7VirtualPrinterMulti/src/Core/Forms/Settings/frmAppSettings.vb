@@ -122,6 +122,7 @@ Public Class frmAppSettings
                     iIxlezaConnectionsChanged = True
 
                 End If
+                frm.Dispose()
 
                 Me.TopMost = True
 
@@ -139,6 +140,7 @@ Public Class frmAppSettings
                     iIxlezaConnectionsChanged = True
 
                 End If
+                frm.Dispose()
 
                 Me.TopMost = True
 
@@ -226,6 +228,7 @@ Public Class frmAppSettings
                 iIxlezaConnectionsChanged = True
 
             End If
+            frm.Dispose()
 
             Me.TopMost = True
 
