@@ -254,10 +254,14 @@ Public Class frmSQLConEdit
                         _ListenerFile = _initFiles.Listener
                     Else
                         MsgBox("Nepodařilo se inicializovat Ixleza SSL Tunnel. Chyba : " & _initFiles.ErrorText, MsgBoxStyle.Critical)
+                        If _TunList IsNot Nothing Then _TunList.Stop()
+                        If _Listener IsNot Nothing Then _Listener.Dispose()
                         Return
                     End If
                 Else
                     MsgBox("Soubor s certifikátem pro File DB se nepodařilo načíst!", MsgBoxStyle.Critical)
+                    If _TunList IsNot Nothing Then _TunList.Stop()
+                    If _Listener IsNot Nothing Then _Listener.Dispose()
                     Return
                 End If
             Else
@@ -350,6 +354,12 @@ Public Class frmSQLConEdit
         Catch ex As Exception
             filesADOstate = False
         End Try
+        SqlConnection.ClearPool(DataConnection)
+        DataConnection.Dispose()
+        SqlConnection.ClearPool(FilesConnection)
+        FilesConnection.Dispose()
+        If DataConnectionADOSSL.State = 1 Then DataConnectionADOSSL.Close()
+        If FilesConnectionADOSSL.State = 1 Then FilesConnectionADOSSL.Close()
 
 
         Dim resultMessage As String = ""
