@@ -95,6 +95,12 @@ Public Class P02_PrintQueueTests
         Assert.Equal(Template, File.ReadAllText(Path.Combine(F.Work, "outputRAW.txt")))
         Assert.Equal(Expected, File.ReadAllText(Out))
         Assert.Equal(0, F.Queued())
+
+        ' A newer template with no text (no matching records) still goes out and leaves the queue.
+        F.Sql("UPDATE PRINT_Report SET Report = @p0, Datum = @p1 WHERE ID = @p2", "".GetBytes(), New Date(2024, 6, 1), ID)
+        F.Queue(ID, "Faktura")
+        ProgramFixture.Tick(Main)
+        Assert.Equal(0, F.Queued())
     End Sub
 
     <Fact>

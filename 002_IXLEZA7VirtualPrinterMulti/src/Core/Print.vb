@@ -414,9 +414,8 @@ Namespace Core
                             Next
 
                             ' Strips every trailing CR and LF so the next line leaves exactly one
-                            ' CRLF at the end. An empty string gives Mid a start of 0, which
-                            ' throws ArgumentException.
-                            While (Mid(xText, xText.Length, 1) = vbLf Or Mid(xText, xText.Length, 1) = vbCr)
+                            ' CRLF at the end. An empty string stops the loop before Mid is called.
+                            While xText.Length > 0 AndAlso (Mid(xText, xText.Length, 1) = vbLf Or Mid(xText, xText.Length, 1) = vbCr)
                                 xText = Mid(xText, 1, xText.Length - 1)
                             End While
 
@@ -612,7 +611,7 @@ Namespace Core
                         xText = xText.Replace(GetNewLinesClearData(f) & Chr(12), vbCrLf)
                     Next
 
-                    While (Mid(xText, xText.Length, 1) = vbLf Or Mid(xText, xText.Length, 1) = vbCr)
+                    While xText.Length > 0 AndAlso (Mid(xText, xText.Length, 1) = vbLf Or Mid(xText, xText.Length, 1) = vbCr)
                         xText = Mid(xText, 1, xText.Length - 1)
                     End While
 
@@ -710,6 +709,7 @@ Namespace Core
             sw.Close()
 
             cmdOutput = sr.ReadToEnd
+            p.Dispose()
             Return cmdOutput
         End Function
         ''' <summary>
