@@ -28,6 +28,9 @@ Public Class P01_StartTests
         Assert.True(Main.cboPrinters.SelectedIndex >= 0)
         Dim Loaded = Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(c.GUID)
         Assert.Equal(New Date(2024, 2, 1, 10, 0, 0), Loaded.ReportDefinitions.ItembyIDReport(7).TimeStamp)
+        ' The day-first stamp reads the same under a month-first culture.
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Assert.Equal(New Date(2024, 2, 1, 10, 0, 0), Settings.UI.LoadReportDefinitions(c.GUID).ItembyIDReport(7).TimeStamp)
         Assert.Equal("PDF", Loaded.PrinterMappings.ItembyIDReport(7).LocalPrinter)
         Assert.Contains("Testovací DB", ProgramFixture.Log(Main))
     End Sub

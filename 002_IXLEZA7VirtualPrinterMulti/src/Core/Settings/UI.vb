@@ -456,11 +456,10 @@ Public Class UI
             ' A Definitions element with no Definition children yields an empty collection. A
             ' missing Definitions element throws and ends in the same empty result.
             For i = 0 To xml.SelectSingleNode("Ixleza.VirtualPrintServer").SelectSingleNode("Definitions").SelectNodes("Definition").Count - 1
-                ' CDate parses with the current culture. The dd.MM.yyyy text written by
-                ' SaveReportDefinitions reads back correctly only under a culture that accepts
-                ' that day-first order. Otherwise the entry throws and all definitions are lost to
-                ' the fallback.
-                reportDefinitions.Add(New ReportDefinition(CInt(xml.SelectSingleNode("Ixleza.VirtualPrintServer").SelectSingleNode("Definitions").SelectNodes("Definition").Item(i).Attributes("IDReport").Value), CDate(xml.SelectSingleNode("Ixleza.VirtualPrintServer").SelectSingleNode("Definitions").SelectNodes("Definition").Item(i).Attributes("TimeStamp").Value)))
+                ' The dd.MM.yyyy text written by SaveReportDefinitions is parsed in that exact
+                ' day-first form, whatever the current culture. An entry that does not match
+                ' throws, and all definitions are lost to the fallback.
+                reportDefinitions.Add(New ReportDefinition(CInt(xml.SelectSingleNode("Ixleza.VirtualPrintServer").SelectSingleNode("Definitions").SelectNodes("Definition").Item(i).Attributes("IDReport").Value), Date.ParseExact(xml.SelectSingleNode("Ixleza.VirtualPrintServer").SelectSingleNode("Definitions").SelectNodes("Definition").Item(i).Attributes("TimeStamp").Value, "dd.MM.yyyy HH:mm:ss", Global.System.Globalization.CultureInfo.InvariantCulture)))
             Next
 
             LoadReportDefinitions = reportDefinitions
