@@ -63,6 +63,8 @@ Public Class P05_PrinterChoiceTests
         Dim Main = F.Start(F.NewConnection())
         Main.cboPrinters.SelectedIndex = Main.cboPrinters.Items.Count - 1
         Assert.Equal("Ixleza Preview (Text)", Settings.UI.LoadServerSettings().LastPrinter)
+        ' Typing in the window (KeyPreview is on) shows no message box.
+        Assert.Null(MessageOf(Sub() ProgramFixture.Invoke(Main, "frmMain_KeyPress", Main.cboPrinters, New KeyPressEventArgs("a"c))))
 
         ProgramFixture.Invoke(Main, "UltraToolbarsManager1_ToolClick", Main.UltraToolbarsManager1, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(Main.UltraToolbarsManager1.Tools("DefaultPrinter")))
         Assert.Equal(New PrinterSettings().PrinterName, Main.cboPrinters.SelectedItem.DisplayText)

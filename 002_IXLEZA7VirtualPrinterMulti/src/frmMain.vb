@@ -469,8 +469,8 @@ Public Class frmMain
 
     Private Sub RegisterPrintServer(ByVal Ixleza As IxlezaConnection)
         Dim cmd As SqlCommand = New SqlCommand
-        cmd.Connection = Database.Connection(Ixleza)
         Try
+            cmd.Connection = Database.Connection(Ixleza)
             ' Upsert keyed on the trimmed VirtualServer name. Each run sets DateForDelete to 60 s
             ' after the database server's current time. BG_RegisterVS repeats this about every 60
             ' s, so the row's expiry is renewed just as it falls due.
@@ -525,6 +525,7 @@ Public Class frmMain
         Try
             Select Case e.Tool.Key
                 Case "AppEnd"
+                    Dim iTimerState As Boolean = iTimer.Enabled
                     iTimer.Enabled = False
                     If MsgBox("Přejete si vypnout aplikaci ? Po vypnutí nebude možno zpracovávat tiskové sestavy.", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                         ' End stops the process at once, without FormClosing or disposal, so the
@@ -533,7 +534,7 @@ Public Class frmMain
                         NotifyIcon1.Visible = False
                         End
                     End If
-                    iTimer.Enabled = True
+                    iTimer.Enabled = iTimerState
                 Case "AppSettings"
 
                     Dim iTimerState As Boolean = False
@@ -551,24 +552,28 @@ Public Class frmMain
                     Else
                         iTimer.Enabled = iTimerState
                     End If
+                    iSettings.Dispose()
                     TopMost = True
                 Case "PrinterMappings"
+                    Dim iTimerState As Boolean = iTimer.Enabled
                     iTimer.Enabled = False
                     TopMost = False
                     Dim iMappings As New frmPrinterMappings()
                     iMappings.ShowDialog()
+                    iMappings.Dispose()
                     TopMost = True
-                    iTimer.Enabled = True
+                    iTimer.Enabled = iTimerState
                 Case "DefaultPrinter"
                     SetDefaultPrinter()
                 Case "TeamViewer"
+                    Dim iTimerState As Boolean = iTimer.Enabled
                     iTimer.Enabled = False
                     TopMost = False
                     If MsgBox("Přejete si spustit aplikaci vzdálená pomoc společnosti Ixleza s.r.o. ?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                         RunTeamViewer()
                     End If
                     TopMost = True
-                    iTimer.Enabled = True
+                    iTimer.Enabled = iTimerState
                 Case "Show"
                     ShowInFront()
                 Case "ClearLog"
@@ -608,13 +613,15 @@ Public Class frmMain
     ''' Any failure yields "" instead of an exception, so registration still runs.
     ''' </summary>
     Private Function GetWanIpAdress2() As String
+        Dim iWS As IXLEZA._7.VirtualPrinterMulti.IxlezaPublicWS.PublicWSClient = Nothing
         Try
-            Dim iWS As New IXLEZA._7.VirtualPrinterMulti.IxlezaPublicWS.PublicWSClient
+            iWS = New IXLEZA._7.VirtualPrinterMulti.IxlezaPublicWS.PublicWSClient
             Dim sRez As String = iWS.GetWANIP()
             iWS.Close()
             iWS = Nothing
             Return sRez
         Catch ex As Exception
+            If iWS IsNot Nothing Then iWS.Abort()
             Return ""
         End Try
     End Function
@@ -806,7 +813,7 @@ Public Class frmMain
     Sub ShowWithAcrobat(ByVal AcrobatPath As String, ByVal FilePath As String)
         Dim Arguments As String = ""
 
-        Arguments = FilePath
+        Arguments = """" & FilePath & """"
 
         Try
             Dim iProcess As Process = New Process
@@ -882,11 +889,12 @@ Public Class frmMain
         cmd.Connection = Database.Connection(Ixleza)
         Try
             ' Exit Sub inside Try still runs Finally, so the connection opened above is closed for
-            ' ID -1 too. Errors from the DELETE are not logged.
+            ' ID -1 too. Errors from the DELETE are logged.
             If ID = -1 Then Exit Sub
             cmd.CommandText = "DELETE FROM NETCOM_PrintSpooler_Virtual WHERE ID=" & ID
             cmd.ExecuteNonQuery()
-        Catch
+        Catch ex As Exception
+            LogAddItem(ex.ToString(), Ixleza)
         Finally
             Database.Close(cmd)
         End Try
@@ -896,7 +904,7 @@ Public Class frmMain
     ''' KeyPreview is on in the designer, so this runs for key presses in every child control.
     ''' </summary>
     Private Sub frmMain_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
-        MsgBox(e.ToString())
+        Debug.WriteLine(e.ToString())
     End Sub
 
     Private Sub cboPrinters_ValueChanged(sender As Object, e As System.EventArgs) Handles cboPrinters.ValueChanged
@@ -968,7 +976,7 @@ Public Class frmMain
             SetIconPrinting()
             Dim i As Integer = 1
             For i = 1 To Current.ServerSettings.IxlezaConnections.Pocet
-                If Current.ServerSettings.IxlezaConnections.IxlezaConnectionByIndex(i).Neaktivni = False Then
+                If Current.ServerSettings.IxlezaConnections.IxlezaConnectionByIndex(i).Neaktivni = False And Current.ServerSettings.IxlezaConnections.IxlezaConnectionByIndex(i).Process Then
                     Dim Reports As List(Of Report) = GetReportsFromDB(Current.ServerSettings.IxlezaConnections.IxlezaConnectionByIndex(i))
                     For Each Report As Report In Reports
                         Print(Report, Current.ServerSettings.IxlezaConnections.IxlezaConnectionByIndex(i))
