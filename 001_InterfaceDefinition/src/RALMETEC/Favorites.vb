@@ -267,22 +267,22 @@ Namespace RALMETEC
       Dim newTitle As Xml.XmlElement = doc.CreateElement("Title")
       ' Any "]]>" is removed because it would close the CDATA section early, so "a]]>b" is written
       ' as "ab". Title, Tooltip and Image must not be Nothing, or Replace throws.
-      newTitle.InnerXml = "<![CDATA[" & Title.Replace("]]>", "") & "]]>"
+      newTitle.InnerXml = "<![CDATA[" & InterfaceFunctions.RemoveCDataEnd(Title) & "]]>"
       newElement.AppendChild(newTitle)
 
       Dim newTooltip As Xml.XmlElement = doc.CreateElement("Tooltip")
-      newTooltip.InnerXml = "<![CDATA[" & Tooltip.Replace("]]>", "") & "]]>"
+      newTooltip.InnerXml = "<![CDATA[" & InterfaceFunctions.RemoveCDataEnd(Tooltip) & "]]>"
       newElement.AppendChild(newTooltip)
 
       Dim newLink As Xml.XmlElement = doc.CreateElement("Url")
       ' Seo wins over Url and gets a leading "/" when it lacks one, so Seo "brakes" gives
       ' "/brakes" and an empty Seo gives Url. IIf evaluates every branch, so Seo must not be
       ' Nothing even when Url is used.
-      newLink.InnerXml = "<![CDATA[" & IIf(String.IsNullOrEmpty(Me.Seo), Me.Url, IIf(Me.Seo.StartsWith("/"), Me.Seo, "/" & Me.Seo)).Replace("]]>", "") & "]]>"
+      newLink.InnerXml = "<![CDATA[" & InterfaceFunctions.RemoveCDataEnd(IIf(String.IsNullOrEmpty(Me.Seo), Me.Url, IIf(Me.Seo.StartsWith("/"), Me.Seo, "/" & Me.Seo))) & "]]>"
       newElement.AppendChild(newLink)
 
       Dim newImage As Xml.XmlElement = doc.CreateElement("Image")
-      newImage.InnerXml = "<![CDATA[" & Image.Replace("]]>", "") & "]]>"
+      newImage.InnerXml = "<![CDATA[" & InterfaceFunctions.RemoveCDataEnd(Image) & "]]>"
       newElement.AppendChild(newImage)
 
       Dim iParent As Xml.XmlElement = doc.CreateElement("Parent")

@@ -1450,7 +1450,7 @@ Namespace RALMETEC
       el = doc.CreateElement(name)
       If cdata Then
         ' "]]>" is removed from the value because it would end the CDATA section early.
-        el.InnerXml = "<![CDATA[" & value.Replace("]]>", "") & "]]>"
+        el.InnerXml = "<![CDATA[" & InterfaceFunctions.RemoveCDataEnd(value) & "]]>"
       Else
         el.InnerText = value
       End If
