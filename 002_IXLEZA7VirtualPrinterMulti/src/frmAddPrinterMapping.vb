@@ -184,6 +184,7 @@ Public Class frmAddPrinterMapping
             txtTiskopisID.Text = mForm.ReportID
             txtTiskopisName.Value = mForm.ReportName
         End If
+        mForm.Dispose()
     End Sub
 
     Private Sub SetTlacitka()

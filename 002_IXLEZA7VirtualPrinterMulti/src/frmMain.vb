@@ -641,6 +641,7 @@ Public Class frmMain
                         Case False
                             Dim iAdd As New frmAddPrinterMapping(Report.IDReport, Report.Name, frmAddPrinterMapping.FormType.AddPrinterNotFoundPrinter, Ixleza)
                             iAdd.ShowDialog()
+                            iAdd.Dispose()
                         Case True
                             Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(Ixleza.GUID).PrinterMappings.Add(New InterfaceDefinition.ClassesVirtualPrintServer.PrinterMapping(Report.IDReport, Report.Name, cboPrinters.SelectedItem.DisplayText, False, False, "", 0, 0, "", False, False, "", InterfaceDefinition.ClassesVirtualPrintServer.Enums.PrintCopyTypes.Default, InterfaceDefinition.ClassesVirtualPrintServer.Enums.DuplexType.Simplex))
                             InterfaceDefinition.ClassesVirtualPrintServer.UI.SavePrinterMappings(Current.ServerSettings.DataFolderPath & "\" & Ixleza.GUID & "\mappings.cfg", Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(Ixleza.GUID).PrinterMappings, Current.GetPCIdentifikator, Database.Connection(Ixleza))
@@ -652,6 +653,7 @@ Public Class frmMain
                 Case False
                     Dim iAdd As New frmAddPrinterMapping(Report.IDReport, Report.Name, frmAddPrinterMapping.FormType.AddPrinterNotFoundMapping, Ixleza)
                     iAdd.ShowDialog()
+                    iAdd.Dispose()
                 Case True
                     Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(Ixleza.GUID).PrinterMappings.Add(New InterfaceDefinition.ClassesVirtualPrintServer.PrinterMapping(Report.IDReport, Report.Name, cboPrinters.SelectedItem.DisplayText, False, False, "", 0, 0, "", False, False, "", InterfaceDefinition.ClassesVirtualPrintServer.Enums.PrintCopyTypes.Default, InterfaceDefinition.ClassesVirtualPrintServer.Enums.DuplexType.Simplex))
                     InterfaceDefinition.ClassesVirtualPrintServer.UI.SavePrinterMappings(Current.ServerSettings.DataFolderPath & "\" & Ixleza.GUID & "\mappings.cfg", Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(Ixleza.GUID).PrinterMappings, Current.GetPCIdentifikator, Database.Connection(Ixleza))

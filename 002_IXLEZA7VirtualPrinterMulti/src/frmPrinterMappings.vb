@@ -173,6 +173,7 @@ Public Class frmPrinterMappings
             Nacist()
 
         End If
+        f.Dispose()
 
     End Sub
 
@@ -204,6 +205,7 @@ Public Class frmPrinterMappings
         If f.ShowDialog = Windows.Forms.DialogResult.OK Then
             Nacist()
         End If
+        f.Dispose()
 
     End Sub
 
