@@ -181,8 +181,7 @@ Public Class ProgramCollection
 End Class
 
 ''' <summary>
-''' Base of the program's tests: the program runs under the Czech culture, as on its users' PCs, so
-''' the day-first dates it writes read back.
+''' Base of the program's tests: the program runs under the Czech culture, as on its users' PCs.
 ''' </summary>
 Public MustInherit Class ProgramTest
     Implements IDisposable
