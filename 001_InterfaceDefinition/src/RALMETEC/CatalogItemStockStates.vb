@@ -468,7 +468,6 @@ Namespace RALMETEC
                     Try
                         value = Me.Sklady(si.ID)
 
-                        If userStockViewType = InterfaceDefinition.Enums.StockViewTypes.UseGlobalSetting Then userStockViewType = globalStockViewType
                         result += value
 
                     Catch ex As Exception
