@@ -142,6 +142,15 @@ Public Class P02_PrintQueueTests
         ProgramFixture.Tick(Main)
         Assert.Matches("SHOW .*\.pdf", File.ReadAllLines(AcrobatLog).Last())
         Assert.Equal(0, F.Queued())
+
+        ' A wrong program path leaves the row queued, for showing and for printing.
+        Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(c.GUID).AdobeAcrobatPath = Acrobat & ".missing"
+        F.Queue(-889, "Dodací list", RAWFileData:=Convert.ToBase64String("%PDF-1.4 test".GetBytes()))
+        ProgramFixture.Tick(Main)
+        Assert.Equal(1, F.Queued())
+        Current.ServerSettings.IxlezaConnections.IxlezaConnectionByKey(c.GUID).AdobeAcrobatNoPrint = False
+        ProgramFixture.Tick(Main)
+        Assert.Equal(1, F.Queued())
     End Sub
 
     <Fact>

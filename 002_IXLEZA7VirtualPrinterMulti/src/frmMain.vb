@@ -789,7 +789,8 @@ Public Class frmMain
             iProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
 
             ' The process gets 5 s; after that it is killed and the file is deleted whether or not
-            ' the job finished. Deletion errors and all other errors are ignored.
+            ' the job finished. Deletion errors are ignored; any other error goes to the caller, so
+            ' the row stays queued.
             If iProcess.WaitForExit(5000) = False Then
                 If iProcess.HasExited = False Then
                     iProcess.Kill()
@@ -805,7 +806,7 @@ Public Class frmMain
             Catch
             End Try
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
@@ -832,7 +833,7 @@ Public Class frmMain
 
 
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
     ''' <summary>
