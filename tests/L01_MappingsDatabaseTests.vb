@@ -41,5 +41,10 @@ Public Class L01_MappingsDatabaseTests
         UI.SavePrinterMappings(Stamp.AddDays(1), m, IDPC2, F.Open())
         Assert.Equal(Stamp.AddDays(1), UI.LoadPrinterMappingsFromDB(IDPC2, F.Open(), "PC2").MappingsDate)
         Assert.Equal("PDF", UI.LoadPrinterMappingsFromDB(F.Open(), "PC2").ItembyIDReport(5).LocalPrinter)
+
+        ' A database update that fails is passed to the caller.
+        Dim Dropped As SqlClient.SqlConnection = F.Open()
+        Dropped.Close()
+        Assert.Throws(Of InvalidOperationException)(Sub() UI.SavePrinterMappings(Path.Combine(F.Work, "pc1.cfg"), m, "PC1", Dropped))
     End Sub
 End Class

@@ -355,8 +355,8 @@ Namespace ClassesVirtualPrintServer
             Next
             root.AppendChild(Mappings)
             ' The file is written before the database. If Save throws, the database is not
-            ' touched. A database failure after a successful file write is caught inside
-            ' SavePrinterMappingsToDB, leaving file and row different.
+            ' touched. A database failure after a successful file write is passed to the caller,
+            ' with file and row different.
             doc.Save(FilePath)
             'Salvataggio anche sul DataBase
             SavePrinterMappingsToDB(doc, DataNow, VirtualPrinterName, Con)
@@ -585,8 +585,8 @@ Namespace ClassesVirtualPrintServer
 
         ''' <summary>
         ''' Updates Mappings and MappingsDate together on every row whose trimmed name equals
-        ''' VirtualServerName. Exceptions are caught and dropped, and zero matched rows is not
-        ''' reported, so the caller gets no sign of the outcome. The connection is closed
+        ''' VirtualServerName. Exceptions are passed to the caller; with Con Nothing no row is written
+        ''' and no error is raised. Zero matched rows is not reported. The connection is closed
         ''' afterwards.
         ''' </summary>
         Public Shared Sub SavePrinterMappingsToDB(data As Xml.XmlDocument, MappingsDate As DateTime, VirtualServerName As String, Con As SqlClient.SqlConnection)
@@ -605,6 +605,7 @@ Namespace ClassesVirtualPrintServer
 
                 Cmd.ExecuteNonQuery()
             Catch ex As Exception
+                If Con IsNot Nothing Then Throw
             Finally
                 If Cmd.Transaction IsNot Nothing Then Cmd.Transaction.Dispose()
                 If Cmd.Connection IsNot Nothing Then Cmd.Connection.Close()
