@@ -134,6 +134,15 @@ Public Class L08_WebCatalogResultTests
         Assert.Equal({41, 42, 43, 44, 45}, Ids(page))
         Assert.Equal(Enumerable.Range(21, 20).ToArray(), Ids(result.Page(2)))
 
+        ' Items added with duplicity, sharing one catalog group, all stay on their page.
+        Dim dup As New WebCatalogResult(20)
+        For Each g In {"g1", "g2"}
+            Dim d As WebCatalogItem = SysItem(60, "C", "C", "Z", 1)
+            d.CatalogItem.ImportGUID = g
+            dup.AddWithDuplicity(d)
+        Next
+        Assert.Equal({"ID_-1_60_-1_g1", "ID_-1_60_-1_g2"}, dup.Page(1).Items.Keys)
+
         result.PageSize = 15
         Assert.Equal(3, result.PageCount)
         result.PageSize = 0
@@ -210,9 +219,24 @@ Public Class L08_WebCatalogResultTests
         Assert.Equal({1, 3, 4, 2}, Ids(result))
         cf.PreferredMark = ""
 
+        ' Sorting by the TecDoc code alone.
+        Dim td As New WebCatalogResult()
+        td.Add(TdItem(12, "F2", "Mann", 1))
+        td.Add(TdItem(11, "F1", "Mann", 1))
+        td.Sort(SortOrder.Ascending, SortMode.KodTecDoc, cf, False, Nothing)
+        Assert.Equal({11, 12}, Ids(td))
+
         ' The item whose code equals the searched one leads, ignoring case and spaces.
         result.Sort(Enums.SearchModeTextPosition.StartsWith, SortOrder.Ascending, SortMode.VazbaSystemu_KodPolozky, cf, False, New StockViewSetting(True), -1, "x2", False, Nothing, -1)
         Assert.Equal({2, 1, 3, 4}, Ids(result))
+
+        ' Two unpriced cross items, with neither catalog group nor TecDoc article, still sort.
+        For Each oem In {9, 10}
+            result.Add(New WebCatalogItem(New CatalogItem(), New CrossItem(oem, "OE" & oem, "", "", ""), SourceType.SystemCross))
+        Next
+        result.Add(SysItem(5, "X-5", "Ee", "Bosch", 5))
+        result.Sort(SortOrder.Ascending, SortMode.CenaVzestupne, cf, False, Nothing)
+        Assert.Equal({5, 3, 4, 1, -1, -1, 2}, Ids(result))
     End Sub
 
     <Fact>

@@ -352,9 +352,9 @@ Namespace RALMETEC
 
     ''' <summary>
     ''' This also stores Index as the current PageIndex. It takes items (Index-1)*PageSize+1 through
-    ''' Index*PageSize; PageSize 20 and Index 3 give items 41 to 60. The page is filled through Add,
-    ''' so items sharing an IDSkupina with one already on the page are skipped. The new result has
-    ''' the default PageSize of 20.
+    ''' Index*PageSize; PageSize 20 and Index 3 give items 41 to 60. Each item keeps its key, so
+    ''' items added with duplicity or sharing an IDSkupina all stay. The new result has the default
+    ''' PageSize of 20.
     ''' </summary>
     Public ReadOnly Property Page(ByVal Index As Integer) As WebCatalogResult
       Get
@@ -362,7 +362,8 @@ Namespace RALMETEC
         Dim tmp = New WebCatalogResult
         For i = 1 To iList.Count
           If i >= (Index * iPageSize) - iPageSize + 1 And i <= (Index * iPageSize) Then
-            tmp.Add(Item(i))
+            tmp.iList.Add(iList.Keys.ElementAt(i - 1), Item(i))
+            tmp.iListUnfiltered.Add(iList.Keys.ElementAt(i - 1), Item(i))
           End If
         Next
         Return tmp
@@ -1098,6 +1099,8 @@ Namespace RALMETEC
                 End If
               Case WebCatalogItemSortMode.VazbaSystemu_KodTecDoc
                 SL.Add(Sorter & IIf(itm.CatalogItem.IDSkupina > 0, 0, 1) & isSub & "_" & itm.TecDocItem.ArticleNo & "_" & "__" & itm.ID, itm.ID)
+              Case WebCatalogItemSortMode.KodTecDoc
+                SL.Add(Sorter & isSub & "_" & itm.TecDocItem.ArticleNo & "_" & "__" & itm.ID, itm.ID)
               Case WebCatalogItemSortMode.Znacka
                 ' Spaces are removed from the brand before comparing, so "A B" and "AB" sort
                 ' together.
@@ -1116,30 +1119,30 @@ Namespace RALMETEC
               Case WebCatalogItemSortMode.CenaVzestupne
                 ' Items with a CenaProdejni of zero get "X_" in place of a price, so they follow
                 ' all priced items in both price orders. The test uses CenaProdejni even when moc
-                ' selects CenaPultova. These keys end in IDSkupina, or in ArticleID when IDSkupina
-                ' is -1, so that value must be unique among items with the same price.
+                ' selects CenaPultova. These keys hold IDSkupina, or ArticleID when IDSkupina is -1,
+                ' and end in itm.ID, so items with the same price and group keep apart.
                 If itm.CatalogItemDetail.Cena.CenaProdejni = 0 Then
                   If Not itm.CatalogItem.IDSkupina = -1 Then
-                    SL.Add(Sorter & "X_" & itm.CatalogItem.IDSkupina, itm.ID)
+                    SL.Add(Sorter & "X_" & itm.CatalogItem.IDSkupina & "_" & itm.ID, itm.ID)
                   Else
-                    SL.Add(Sorter & "X_" & itm.TecDocItem.ArticleID, itm.ID)
+                    SL.Add(Sorter & "X_" & itm.TecDocItem.ArticleID & "_" & itm.ID, itm.ID)
                   End If
 
                 Else
                   Dim pric As Double = IIf(moc, itm.CatalogItemDetail.Cena.CenaPultova, itm.CatalogItemDetail.Cena.CenaProdejni)
                   If Not itm.CatalogItem.IDSkupina = -1 Then
-                    SL.Add(Sorter & pric.ToString("#0.00").PadLeft(20, "0") & "_" & itm.CatalogItem.IDSkupina, itm.ID)
+                    SL.Add(Sorter & pric.ToString("#0.00").PadLeft(20, "0") & "_" & itm.CatalogItem.IDSkupina & "_" & itm.ID, itm.ID)
                   Else
-                    SL.Add(Sorter & pric.ToString("#0.00").PadLeft(20, "0") & "_" & itm.TecDocItem.ArticleID, itm.ID)
+                    SL.Add(Sorter & pric.ToString("#0.00").PadLeft(20, "0") & "_" & itm.TecDocItem.ArticleID & "_" & itm.ID, itm.ID)
                   End If
 
                 End If
               Case WebCatalogItemSortMode.CenaSestupne
                 If itm.CatalogItemDetail.Cena.CenaProdejni = 0 Then
                   If Not itm.CatalogItem.IDSkupina = -1 Then
-                    SL.Add(Sorter & "X_" & itm.CatalogItem.IDSkupina, itm.ID)
+                    SL.Add(Sorter & "X_" & itm.CatalogItem.IDSkupina & "_" & itm.ID, itm.ID)
                   Else
-                    SL.Add(Sorter & "X_" & itm.TecDocItem.ArticleID, itm.ID)
+                    SL.Add(Sorter & "X_" & itm.TecDocItem.ArticleID & "_" & itm.ID, itm.ID)
                   End If
                 Else
                   Dim r As Decimal = Nothing
@@ -1153,9 +1156,9 @@ Namespace RALMETEC
                   Dim str As String = r.ToString("#0.00")
                   str = str.PadLeft(40, "0")
                   If Not itm.CatalogItem.IDSkupina = -1 Then
-                    SL.Add(Sorter & str & "_" & itm.CatalogItem.IDSkupina, itm.ID)
+                    SL.Add(Sorter & str & "_" & itm.CatalogItem.IDSkupina & "_" & itm.ID, itm.ID)
                   Else
-                    SL.Add(Sorter & str & "_" & itm.TecDocItem.ArticleID, itm.ID)
+                    SL.Add(Sorter & str & "_" & itm.TecDocItem.ArticleID & "_" & itm.ID, itm.ID)
                   End If
                 End If
             End Select
