@@ -585,9 +585,9 @@ Namespace ClassesVirtualPrintServer
 
         ''' <summary>
         ''' Updates Mappings and MappingsDate together on every row whose trimmed name equals
-        ''' VirtualServerName. Exceptions are passed to the caller; with Con Nothing no row is written
-        ''' and no error is raised. Zero matched rows is not reported. The connection is closed
-        ''' afterwards.
+        ''' VirtualServerName. Exceptions are passed to the caller; with Con Nothing no row is
+        ''' written and no error is raised. Zero matched rows is not reported. The connection is
+        ''' closed afterwards.
         ''' </summary>
         Public Shared Sub SavePrinterMappingsToDB(data As Xml.XmlDocument, MappingsDate As DateTime, VirtualServerName As String, Con As SqlClient.SqlConnection)
             Dim Cmd As New SqlClient.SqlCommand

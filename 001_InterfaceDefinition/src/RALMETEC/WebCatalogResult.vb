@@ -362,8 +362,9 @@ Namespace RALMETEC
         Dim tmp = New WebCatalogResult
         For i = 1 To iList.Count
           If i >= (Index * iPageSize) - iPageSize + 1 And i <= (Index * iPageSize) Then
-            tmp.iList.Add(iList.Keys.ElementAt(i - 1), Item(i))
-            tmp.iListUnfiltered.Add(iList.Keys.ElementAt(i - 1), Item(i))
+            Dim key As String = iList.Keys.ElementAt(i - 1)
+            tmp.iList.Add(key, iList(key))
+            tmp.iListUnfiltered.Add(key, iList(key))
           End If
         Next
         Return tmp
